@@ -3,17 +3,17 @@ Namespace Global.tools
     ''' <summary>
     ''' Initialisierung der Bibliothek
     ''' </summary>
-    Public Class Lizenztool
+    Public Module Lizenztool
 
-        Private Shared sSchluessel As String
+        Private sSchluessel As String
 
         ''' <summary>
         ''' Merkt sich den übergebenen Schlüssel; es wird nichts geprüft
         ''' </summary>
-        Public Shared Sub InitializeDLL(Schluessel As String)
+        Public Sub InitializeDLL(Schluessel As String)
             sSchluessel = Schluessel
         End Sub
 
-    End Class
+    End Module
 
 End Namespace

@@ -5,21 +5,21 @@ Namespace Global.tools
     ''' <summary>
     ''' Schreibt Protokollzeilen in eine Logdatei im festgelegten Verzeichnis
     ''' </summary>
-    Public Class log
+    Public Module log
 
-        Private Shared sLogPfad As String = String.Empty
+        Private sLogPfad As String = String.Empty
 
         ''' <summary>
         ''' Legt das Verzeichnis fest, in das Logschreiben schreibt
         ''' </summary>
-        Public Shared Sub LogPfadFestlegen(Logpfad As String)
+        Public Sub LogPfadFestlegen(Logpfad As String)
             sLogPfad = Logpfad
         End Sub
 
         ''' <summary>
         ''' Hängt eine Zeile mit Zeitstempel an die Logdatei des Tages an. Ohne Logpfad oder bei einem Fehler wird nichts geschrieben.
         ''' </summary>
-        Public Shared Sub Logschreiben(Text As String)
+        Public Sub Logschreiben(Text As String)
             Try
                 If String.IsNullOrEmpty(sLogPfad) Then Return
                 tool.VerzeichnisAnlegen(sLogPfad)
@@ -28,6 +28,6 @@ Namespace Global.tools
             End Try
         End Sub
 
-    End Class
+    End Module
 
 End Namespace

@@ -6,7 +6,7 @@ Namespace Global.tools
     ''' <summary>
     ''' Allgemeine Hilfsfunktionen: INI-Dateien, Verzeichnisse, Zeitstrings, Aufruf von Webseiten
     ''' </summary>
-    Public Class tool
+    Public Module tool
 
         ''' <summary>
         ''' Schlüssel für Crypt und DeCrypt
@@ -24,7 +24,7 @@ Namespace Global.tools
         ''' <summary>
         ''' Liest einen Wert; Sektion und Schlüssel ohne Beachtung der Groß-/Kleinschreibung. Fehlt der Schlüssel, wird Standard geliefert.
         ''' </summary>
-        Public Shared Function INI_Read(Sektion As String, Schluessel As String, Standard As String, Datei As String) As String
+        Public Function INI_Read(Sektion As String, Schluessel As String, Standard As String, Datei As String) As String
             Dim zeilen As List(Of String) = IniZeilen(Datei)
             Dim index As Integer = SchluesselZeile(zeilen, Sektion, Schluessel)
             If index < 0 Then Return Standard
@@ -35,7 +35,7 @@ Namespace Global.tools
         ''' <summary>
         ''' Schreibt einen Wert; fehlende Sektion, Schlüssel und Datei werden angelegt
         ''' </summary>
-        Public Shared Sub INI_Write(Sektion As String, Schluessel As String, Wert As String, Datei As String)
+        Public Sub INI_Write(Sektion As String, Schluessel As String, Wert As String, Datei As String)
             Dim zeilen As List(Of String) = IniZeilen(Datei)
             Dim index As Integer = SchluesselZeile(zeilen, Sektion, Schluessel)
             If index >= 0 Then
@@ -60,14 +60,14 @@ Namespace Global.tools
         ''' <summary>
         ''' Liefert die Namen aller Sektionen in der Reihenfolge der Datei
         ''' </summary>
-        Public Shared Function INI_CountSektions(Datei As String) As List(Of String)
+        Public Function INI_CountSektions(Datei As String) As List(Of String)
             Return INI_CountSektionsByName(Datei, String.Empty)
         End Function
 
         ''' <summary>
         ''' Liefert die Namen aller Sektionen, die mit Name beginnen
         ''' </summary>
-        Public Shared Function INI_CountSektionsByName(Datei As String, Name As String) As List(Of String)
+        Public Function INI_CountSektionsByName(Datei As String, Name As String) As List(Of String)
             Dim liste As New List(Of String)
             For Each zeile As String In IniZeilen(Datei)
                 Dim sektion As String = SektionName(zeile)
@@ -79,14 +79,14 @@ Namespace Global.tools
         ''' <summary>
         ''' Zählt die Schlüssel einer Sektion, die mit Schluesselanfang beginnen
         ''' </summary>
-        Public Shared Function INI_CountSektionKeys(Datei As String, Sektion As String, Schluesselanfang As String) As Integer
+        Public Function INI_CountSektionKeys(Datei As String, Sektion As String, Schluesselanfang As String) As Integer
             Return INI_GetSektionKeyList(Datei, Sektion, Schluesselanfang).Count
         End Function
 
         ''' <summary>
         ''' Liefert die Schlüssel einer Sektion, die mit Schluesselanfang beginnen
         ''' </summary>
-        Public Shared Function INI_GetSektionKeyList(Datei As String, Sektion As String, Schluesselanfang As String) As List(Of String)
+        Public Function INI_GetSektionKeyList(Datei As String, Sektion As String, Schluesselanfang As String) As List(Of String)
             Dim liste As New List(Of String)
             Dim zeilen As List(Of String) = IniZeilen(Datei)
             Dim sektionIndex As Integer = SektionZeile(zeilen, Sektion)
@@ -101,7 +101,7 @@ Namespace Global.tools
         ''' <summary>
         ''' Löscht einen Schlüssel
         ''' </summary>
-        Public Shared Sub INI_DeleteKey(Sektion As String, Schluessel As String, Datei As String)
+        Public Sub INI_DeleteKey(Sektion As String, Schluessel As String, Datei As String)
             Dim zeilen As List(Of String) = IniZeilen(Datei)
             Dim index As Integer = SchluesselZeile(zeilen, Sektion, Schluessel)
             If index < 0 Then Return
@@ -112,7 +112,7 @@ Namespace Global.tools
         ''' <summary>
         ''' Löscht eine Sektion mit allen Schlüsseln
         ''' </summary>
-        Public Shared Sub INI_DeleteSection(Sektion As String, Datei As String)
+        Public Sub INI_DeleteSection(Sektion As String, Datei As String)
             Dim zeilen As List(Of String) = IniZeilen(Datei)
             Dim sektionIndex As Integer = SektionZeile(zeilen, Sektion)
             If sektionIndex < 0 Then Return
@@ -120,19 +120,19 @@ Namespace Global.tools
             IniSchreiben(Datei, zeilen)
         End Sub
 
-        Private Shared Function IniZeilen(Datei As String) As List(Of String)
+        Private Function IniZeilen(Datei As String) As List(Of String)
             If Not File.Exists(Datei) Then Return New List(Of String)
             Return New List(Of String)(File.ReadAllLines(Datei, Encoding.UTF8))
         End Function
 
-        Private Shared Sub IniSchreiben(Datei As String, zeilen As List(Of String))
+        Private Sub IniSchreiben(Datei As String, zeilen As List(Of String))
             File.WriteAllLines(Datei, zeilen, New UTF8Encoding(False))
         End Sub
 
         ''' <summary>
         ''' Name der Sektion, wenn die Zeile eine Sektion beginnt, sonst Nothing
         ''' </summary>
-        Private Shared Function SektionName(zeile As String) As String
+        Private Function SektionName(zeile As String) As String
             Dim text As String = zeile.Trim()
             If text.StartsWith("[") AndAlso text.EndsWith("]") Then Return text.Substring(1, text.Length - 2).Trim()
             Return Nothing
@@ -141,13 +141,13 @@ Namespace Global.tools
         ''' <summary>
         ''' Name des Schlüssels einer Zeile Schlüssel=Wert, sonst Nothing (auch für Kommentare)
         ''' </summary>
-        Private Shared Function SchluesselName(zeile As String) As String
+        Private Function SchluesselName(zeile As String) As String
             Dim text As String = zeile.Trim()
             If text.StartsWith(";") OrElse text.IndexOf("="c) < 1 Then Return Nothing
             Return text.Substring(0, text.IndexOf("="c)).Trim()
         End Function
 
-        Private Shared Function SektionZeile(zeilen As List(Of String), Sektion As String) As Integer
+        Private Function SektionZeile(zeilen As List(Of String), Sektion As String) As Integer
             For i As Integer = 0 To zeilen.Count - 1
                 If String.Equals(SektionName(zeilen(i)), Sektion, StringComparison.OrdinalIgnoreCase) Then Return i
             Next
@@ -157,7 +157,7 @@ Namespace Global.tools
         ''' <summary>
         ''' Index der ersten Zeile hinter der Sektion
         ''' </summary>
-        Private Shared Function SektionEnde(zeilen As List(Of String), sektionIndex As Integer) As Integer
+        Private Function SektionEnde(zeilen As List(Of String), sektionIndex As Integer) As Integer
             Dim i As Integer = sektionIndex + 1
             While i < zeilen.Count AndAlso SektionName(zeilen(i)) Is Nothing
                 i += 1
@@ -165,7 +165,7 @@ Namespace Global.tools
             Return i
         End Function
 
-        Private Shared Function SchluesselZeile(zeilen As List(Of String), Sektion As String, Schluessel As String) As Integer
+        Private Function SchluesselZeile(zeilen As List(Of String), Sektion As String, Schluessel As String) As Integer
             Dim sektionIndex As Integer = SektionZeile(zeilen, Sektion)
             If sektionIndex < 0 Then Return -1
             For i As Integer = sektionIndex + 1 To SektionEnde(zeilen, sektionIndex) - 1
@@ -179,14 +179,14 @@ Namespace Global.tools
         ''' <summary>
         ''' Legt ein Verzeichnis an, wenn es fehlt
         ''' </summary>
-        Public Shared Sub VerzeichnisAnlegen(Pfad As String)
+        Public Sub VerzeichnisAnlegen(Pfad As String)
             If Not Directory.Exists(Pfad) Then Directory.CreateDirectory(Pfad)
         End Sub
 
         ''' <summary>
         ''' Liefert Datum, Uhrzeit oder beides als Text
         ''' </summary>
-        Public Shared Function Zeitstring(Art As eZeit) As String
+        Public Function Zeitstring(Art As eZeit) As String
             Select Case Art
                 Case eZeit.Datum
                     Return Date.Now.ToString("yyyy-MM-dd")
@@ -200,14 +200,14 @@ Namespace Global.tools
         ''' <summary>
         ''' Wartet die angegebenen Millisekunden
         ''' </summary>
-        Public Shared Sub wait(Millisekunden As Integer)
+        Public Sub wait(Millisekunden As Integer)
             System.Threading.Thread.Sleep(Millisekunden)
         End Sub
 
         ''' <summary>
         ''' Öffnet eine Adresse mit dem Standardprogramm
         ''' </summary>
-        Public Shared Sub CallUrl(Url As String)
+        Public Sub CallUrl(Url As String)
             Try
                 Process.Start(Url)
             Catch ex As Exception
@@ -218,17 +218,17 @@ Namespace Global.tools
         ''' <summary>
         ''' Verschlüsselt einen Text (Kennwörter in der Benutzerdatei)
         ''' </summary>
-        Public Shared Function Crypt(Text As String) As String
+        Public Function Crypt(Text As String) As String
             Return New Global.DrataNo.cryptAES.Aes256Base64Encrypter().Encrypt(Text, CryptSchluessel)
         End Function
 
         ''' <summary>
         ''' Entschlüsselt einen mit Crypt verschlüsselten Text
         ''' </summary>
-        Public Shared Function DeCrypt(Text As String) As String
+        Public Function DeCrypt(Text As String) As String
             Return New Global.DrataNo.cryptAES.Aes256Base64Encrypter().Decrypt(Text, CryptSchluessel)
         End Function
 
-    End Class
+    End Module
 
 End Namespace

@@ -43,7 +43,7 @@ Public Class Einstellungen
         '.................................................................................
         'Typname mit Level zusammensetzten für Passende Ini Einstellungen auszulesen
 
-        Dim DokTyp As String = Formatting.TextFormatter.xDPD9nQvPO(res(0)) & Chr(46) & Formatting.TextFormatter.a0DDVhJae2(res(0), res(1))
+        Dim DokTyp As String = Formatting.TextFormatter.FormatKeywordClass(res(0)) & "\" & Formatting.TextFormatter.FormatKeywordField(res(0), res(1))
         Dim Schlagworte As New List(Of String)
 
         archivDB = Me.myini.GetSetDokfeld(DokTyp, IniEnum.DocKey.ARCHIVDB, IniEnum.eGetSetMode.GetMode, "")

@@ -783,7 +783,7 @@ Public Class FrmWizBerichtFreieWahl
 
             Dim objiniSuquelleLesen As New IniSearch(StatistikDateiName, objZalbefenSysInfo.SystemLogfad)
 
-            objiniSuquelleLesen.GetSetSuchfeld(FeldName:=Me.LstBoxSchlagwoerter.SelectedItem.ToString, eGetSetMode:=IniEnum.eGetSetMode.SetMode, sFeldWert:=String.Empty)
+            objiniSuquelleLesen.GetSetSuchfeld(Me.LstBoxSchlagwoerter.SelectedItem.ToString, IniEnum.eGetSetMode.SetMode, String.Empty)
         Else
             btFilterwertspeichern.Enabled = True
         End If
@@ -807,7 +807,7 @@ Public Class FrmWizBerichtFreieWahl
 
                 Dim objiniSuquelleLesen As New IniSearch(StatistikDateiName, objZalbefenSysInfo.SystemLogfad)
 
-                Me.txtFilter.Text = objiniSuquelleLesen.GetSetSuchfeld(FeldName:=itemText, eGetSetMode:=IniEnum.eGetSetMode.GetMode, sFeldWert:="")
+                Me.txtFilter.Text = objiniSuquelleLesen.GetSetSuchfeld(itemText, IniEnum.eGetSetMode.GetMode, "")
 
                 ' Setting txtFilter.Text above raises txtFilterChanged, which enables the button.
                 ' It is disabled again afterwards, so this line must stay last.
@@ -846,7 +846,7 @@ Public Class FrmWizBerichtFreieWahl
 
                 Dim objiniSuquelleLesen As New IniSearch(StatistikDateiName, objZalbefenSysInfo.SystemLogfad)
 
-                objiniSuquelleLesen.GetSetSuchfeld(FeldName:=itemText, eGetSetMode:=IniEnum.eGetSetMode.SetMode, sFeldWert:=Me.txtFilter.Text)
+                objiniSuquelleLesen.GetSetSuchfeld(itemText, IniEnum.eGetSetMode.SetMode, Me.txtFilter.Text)
 
                 Me.btFilterwertspeichern.Enabled = False
             End If
@@ -1176,13 +1176,13 @@ Public Class FrmWizBerichtFreieWahl
             Select Case EnumWertNummer
 
                 Case 0
-                    Return Global.IniEnum.Spaltentyp.Text
+                    Return IniEnum.Spaltentyp.Text
 
                 Case 1
-                    Return Global.IniEnum.Spaltentyp.Zahl
+                    Return IniEnum.Spaltentyp.Zahl
 
                 Case 2
-                    Return Global.IniEnum.Spaltentyp.Datum
+                    Return IniEnum.Spaltentyp.Datum
 
 
             End Select
@@ -1192,7 +1192,7 @@ Public Class FrmWizBerichtFreieWahl
 
         End Try
 
-        Return Global.IniEnum.Spaltentyp.Text
+        Return IniEnum.Spaltentyp.Text
 
     End Function
 
@@ -1215,7 +1215,7 @@ Public Class FrmWizBerichtFreieWahl
             log.Logschreiben(Environment.UserName & "|" & Environment.MachineName & "|" & Me.GetType.Name & "|" & ex.Message)
 
             ' gib einen String zurück, auch wenn dieser nicht in der Enumeration enthalten ist
-            Return Global.IniEnum.Spaltentyp.Text
+            Return IniEnum.Spaltentyp.Text
         End Try
 
 

@@ -114,10 +114,10 @@ Public Class InxAddin
             MessageBox.Show("Das Velbenor Lizenzsystem hat zur Zeit Probleme mit zugewiesenen Lizenzen! Kontaktieren Sie den Lizenzserver-Administrator!", "Lizenzsystem", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' This flag gates OpenDocument, RequiresFilename, AddDocument, Query and
             ' ExecuteMenuItem. While it is False they only log or return Nothing.
-            systemInfo.EvririoConnectorLizenzVorhanden = False
+            systemInfo.InoxsionConnectorLizenzVorhanden = False
             Return False
         Else
-            systemInfo.EvririoConnectorLizenzVorhanden = True
+            systemInfo.InoxsionConnectorLizenzVorhanden = True
         End If
 
         ' The settings are written again now that the licence state is known.
@@ -165,7 +165,7 @@ Public Class InxAddin
     End Sub
 
     Public Sub OpenDocument(identifier As String) Implements IDmsAddIn.OpenDocument
-        If systemInfo.EvririoConnectorLizenzVorhanden Then
+        If systemInfo.InoxsionConnectorLizenzVorhanden Then
             If identifier.Contains(systemInfo.ZalbefenSeparator) Then
 
                 Dim dokumentVerzeichnis As String = inxHelper.GetDokumentFromArchiv(identifier)
@@ -204,7 +204,7 @@ Public Class InxAddin
 
     Public Function RequiresFilename(documentField As FieldInfo, keywords As IEnumerable(Of DmsKeyword)) As Boolean Implements IDmsAddIn.RequiresFilename
 
-        If systemInfo.EvririoConnectorLizenzVorhanden Then
+        If systemInfo.InoxsionConnectorLizenzVorhanden Then
 
             Dim win As New frmInoxScanOrFile
 
@@ -267,7 +267,7 @@ Public Class InxAddin
 
     Public Function AddDocument(fileName As String, documentField As FieldInfo, keywords As IEnumerable(Of DmsKeyword)) As DocumentItem Implements IDmsAddIn.AddDocument
 
-        If systemInfo.EvririoConnectorLizenzVorhanden Then
+        If systemInfo.InoxsionConnectorLizenzVorhanden Then
 
             Dim nTable As String
             Dim nDocumentField As String
@@ -462,7 +462,7 @@ Public Class InxAddin
     End Property
 
     Public Function ShowConfigDialog() As Boolean Implements IDmsConfiguration.ShowConfigDialog
-        If systemInfo.EvririoConnectorLizenzVorhanden = False Then
+        If systemInfo.InoxsionConnectorLizenzVorhanden = False Then
             MessageBox.Show("Keine Connector-Lizenz unter Ihrem Lizenzsystem ausgetragen. Sie können diese Einstellungsparameter nur anschauen, jedoch nicht verändert oder gespeichert werden.", "Lizenzsystem", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
@@ -490,7 +490,7 @@ Public Class InxAddin
 
     Public Function Query(search As SearchItem, scope As AdressScope, addressInfo As ICurrentViewData, addresses As IEnumerable(Of Address)) As IQueryResult Implements IDmsSearch.Query
 
-        If systemInfo.EvririoConnectorLizenzVorhanden = False Then
+        If systemInfo.InoxsionConnectorLizenzVorhanden = False Then
             Return Nothing
         End If
         Dim result As QueryResult
@@ -507,7 +507,7 @@ Public Class InxAddin
     End Function
 
     Public Function Query(search As SearchItem, scope As AdressScope, from As DateTime, [to] As DateTime, addressInfo As ICurrentViewData, addresses As IEnumerable(Of Address)) As IQueryResult Implements IDmsSearch.Query
-        If systemInfo.EvririoConnectorLizenzVorhanden = False Then
+        If systemInfo.InoxsionConnectorLizenzVorhanden = False Then
             Return Nothing
         End If
 
@@ -523,7 +523,7 @@ Public Class InxAddin
 
     Public Sub ExecuteMenuItem(menuItemName As String, searchResult As ISearchResultItem) Implements IDmsSearch.ExecuteMenuItem
 
-        If systemInfo.EvririoConnectorLizenzVorhanden = False Then
+        If systemInfo.InoxsionConnectorLizenzVorhanden = False Then
             Return
         End If
 

@@ -406,8 +406,8 @@ Public Class MainConfig
                 'Get CONFIGSTATUS
                 arr = lstBoxCobraTabellen.SelectedItem.ToString.Split(".")
                 ' Builds the INI section key for this document field from the table and field
-                ' parts, joined with "|".
-                Sektor = Formatting.TextFormatter.Left(arr(0)) & "|" & Formatting.TextFormatter.GetSektor(arr(0), arr(1))
+                ' parts, joined with "\", as the wizard and AddDocument build it.
+                Sektor = Formatting.TextFormatter.FormatKeywordClass(arr(0)) & "\" & Formatting.TextFormatter.FormatKeywordField(arr(0), arr(1))
                 statusbit = oConfig.GetSetDokfeld(Sektor, IniEnum.DocKey.CONFIGSTATUS, IniEnum.eGetSetMode.GetMode)
                 ' Button state follows CONFIGSTATUS. "konfiguriert" allows only the wizard. "neu"
                 ' and "unvollstaendig" allow only editing. Any other value, including an empty

@@ -48,8 +48,8 @@ Public Class Useranmeldung
         Me.lblHinweis.Text = "Bitte melden Sie sich mit Ihre Benutzername und Passwort"
         Me.lblKonfig.Text = "Sie werden gleich automatisch angemeldet und somit können Sie gleich sofort starten."
 
-        Me.txtServername.Text = Me.sysInfo.EvririoWebServer
-        Me.txtServerPort.Text = Me.sysInfo.EvririoWebServerPort
+        Me.txtServername.Text = Me.sysInfo.InoxsionWebServer
+        Me.txtServerPort.Text = Me.sysInfo.InoxsionWebServerPort
         Me.txtUsername.Text = Me.Username
         Me.txtPasswort.Text = Me.Passwort
 

@@ -139,7 +139,7 @@ Public Class Userkontrolle
             If .Username <> String.Empty And .Passwort <> String.Empty Then
                 InxUsername = .Username
                 InxPasswort = .Passwort
-                cls_bscsysinfo.InoxsionWebServer = .inoxsionServer
+                cls_bscsysinfo.InoxsionWebServer = .evririoServer
                 cls_bscsysinfo.InoxsionWebServerPort = .ServerPort
                 ' The short name is recorded as the changing user before the provider settings are
                 ' written.

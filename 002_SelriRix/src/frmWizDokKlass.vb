@@ -51,7 +51,7 @@ Public Class frmWizDokKlass
         ' IdentifierName is the section key for every settings read and write in this form. Edit
         ' mode only finds earlier values if this conversion gives the same text as when they were
         ' saved. dokname must contain a period, or FeldArray(1) throws.
-        Me.IdentifierName = FeldArray(0).avTableToAudatexTable + " " + FeldArray(0).avTableGermanTranslation(FeldArray(1))
+        Me.IdentifierName = TextFormatter.FormatKeywordClass(FeldArray(0)) + "\" + TextFormatter.FormatKeywordField(FeldArray(0), FeldArray(1))
         ' DokKey is overwritten with the part after the separator. From here on it holds only the
         ' mode, and every later check against "editdokclass" depends on that. The Shown handler
         ' runs after Load, so LeseArchiveDBs already sees the reduced value.
@@ -316,12 +316,10 @@ Public Class frmWizDokKlass
         Dim identNuller() As String
         Identifier = Me.dokname.Split("."c)
 
-        ' identNuller(1) requires IdentifierName to contain a period too. Identifier(1) exists
-        ' because the load handler already required a period in dokname.
         identNuller = Me.IdentifierName.Split("."c)
-        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.FIELDFULLNAME, IniEnum.eGetSetMode.SetMode, Identifier(1).avTableToAudatexTable(identNuller(1)))
-        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.TABLEFULLNAME, IniEnum.eGetSetMode.SetMode, Identifier(0).avTableToAudatexTable(identNuller(0)))
-        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.FIELDFULLREALNAME, IniEnum.eGetSetMode.SetMode, Identifier(0).avTableToAudatexTable(identNuller(0)))
+        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.FIELDFULLNAME, IniEnum.eGetSetMode.SetMode, TextFormatter.FormatKeywordField(Identifier(0), Identifier(1)))
+        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.TABLEFULLNAME, IniEnum.eGetSetMode.SetMode, TextFormatter.FormatKeywordClass(Identifier(0)))
+        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.FIELDFULLREALNAME, IniEnum.eGetSetMode.SetMode, TextFormatter.FormatKeywordClass(Identifier(0)))
         'Klapparray für cobraFeldname und velbenorFeldname
         Dim Schlagwortliste As New List(Of String)
         Dim counter As Integer = 0
@@ -342,7 +340,7 @@ Public Class frmWizDokKlass
                     ' throws. The save then stops after the single-value settings above have
                     ' already been written, and SetSchlagwoerter is not reached.
                     SchlagWortsplit = velbenorFeldname.Split(CChar("."))
-                    Schlagwortliste.Add(cobraFeldname + SysInfo.Separator + SchlagWortsplit(0).avTableToAudatexTable + " " + SchlagWortsplit(0).avTableGermanTranslation(SchlagWortsplit(1)))
+                    Schlagwortliste.Add(cobraFeldname + SysInfo.Separator + TextFormatter.FormatKeywordClass(SchlagWortsplit(0)) + " " + TextFormatter.FormatKeywordField(SchlagWortsplit(0), SchlagWortsplit(1)))
                 Else
                     Schlagwortliste.Add(cobraFeldname + SysInfo.Separator + velbenorFeldname)
                 End If
@@ -493,7 +491,7 @@ Public Class frmWizDokKlass
                         ' Stored values without the prefix are split at the period again and
                         ' converted for display before they are compared with the combo items.
                         Dim partialstr() As String = splitstr(1).Split("."c)
-                        valuestr = partialstr(0).avTableToAudatexName + " " + partialstr(0).avTableGermanName(partialstr(1))
+                        valuestr = TextFormatter.FormatKeywordClass(partialstr(0)) + " " + TextFormatter.FormatKeywordField(partialstr(0), partialstr(1))
                     Else
                         valuestr = splitstr(1)
                     End If

@@ -19,6 +19,11 @@ Public Class velbenorHelper
     Private _IniSettings As IniSettings
     Private _IxWorker As DrataNo.DrataNo.InxWorker
 
+    ''' <summary>
+    ''' First entry of a licence list while the licence server is still working on it
+    ''' </summary>
+    Public Const ActiveStringFirst As String = "Active"
+
     Public Sub New(ZalbefenSysInfo As ZalbefenSysinfo, ini As IniSettings)
         ' The licence DLL is initialised before any other object is created.
         Lizenztool.InitializeDLL(6016)
@@ -532,7 +537,7 @@ Public Class velbenorHelper
                     ' Two dots means a date only, so "dd.MM.yyyy" becomes "dd#MM#yyyy". Four dots
                     ' means a date followed by a time written with dots. Characters 0 to 9 are the
                     ' date, 11 to 18 are the time, and the result is "dd#MM#yyyy$hh:mm:ss".
-                    Select Case AnzahlZeichenInString(DatumTmp, ".")
+                    Select Case New cobraFunctions(_ZalbefenSysInfo, _IniSettings).StringCount(DatumTmp, ".", StringComparison.Ordinal)
                         Case 2
 
                             DatumTmp = DatumTmp.Replace(".", "#")
