@@ -1,0 +1,78 @@
+Imports Cobra.APUtil
+Imports Cobra.Common
+Imports Cobra.Common.CobraMain
+Imports Cobra.Common.Database.Data
+Imports Cobra.Common.Database.Interfaces
+Imports Cobra.Common.Database.Schema
+Imports Cobra.Common.DocumentManagement
+Imports Cobra.Security
+Imports SelriRix
+
+''' <summary>
+''' Does the host's part: writes its installation facts, fills its services with an address table,
+''' a document field and users, and loads the add-in
+''' </summary>
+Public Class Host
+
+    Public Const Benutzerkuerzel As String = "ABC"
+
+    Public ReadOnly Einstellungen As New DmsSettings
+    Public ReadOnly Schema As New DatabaseSchema
+    Public ReadOnly Suchdienst As New DmsSearchService
+    Public ReadOnly Kontext As New CobraInfo With {.Shortname = Benutzerkuerzel, .Longname = "Anna Beispiel", .cobraVersion = APApplicationType.Moin20}
+    Public ReadOnly Adressen As New TableInfo With {.LogicalName = "ADRESSEN", .DisplayName = "Adressen"}
+    Public ReadOnly Dokumentfeld As FieldInfo
+    Public ReadOnly Datenpfad As String
+
+    ''' <summary>
+    ''' Installs the host below Ordner, with the archive server at 127.0.0.1:Port and the archive
+    ''' login of the current user (an empty password leaves it out)
+    ''' </summary>
+    Public Sub New(Ordner As String, Port As String, ArchivBenutzer As String, ArchivPasswort As String)
+        Dim installation As String = Path.Combine(Ordner, "Programm") & Path.DirectorySeparatorChar
+        Datenpfad = Path.Combine(Ordner, "Server", "Daten") & "\"
+        Directory.CreateDirectory(installation)
+        Using schluessel = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\CeWare\Office Manager")
+            schluessel.SetValue("D_InstallPath", installation)
+        End Using
+        File.WriteAllLines(installation & "ce.connection.ini", {"[Common]", "DataPath=" & Datenpfad})
+
+        Schema.UnitOfWork.DatabaseName = "Beispiel"
+        Schema.Tables.Add(Adressen)
+        Adressen.AddField(1, "FIRMA", "Firma")
+        Adressen.AddField(2, "KUNDENNR", "Kundennummer")
+        Dokumentfeld = Adressen.AddField(3, "DOKUMENT", "Dokument")
+        Adressen.AddField(4, "BELEGDATUM", "Belegdatum")
+        Dim feld As New DocumentFieldInfo With {.Field = Dokumentfeld}
+        feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = "Kundennummer", .DmsKeywordType = DmsKeywordType.DocumentField, .DocumentFieldInfo = Dokumentfeld})
+        feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = "Belegdatum", .DmsKeywordType = DmsKeywordType.Date, .DocumentFieldInfo = Dokumentfeld})
+        Einstellungen.DocumentFieldInfos.Add(feld)
+        Suchdienst.Settings = Einstellungen
+        Container.Register(Of IDatabaseSchema)(Schema)
+        Container.Register(Of IDmsSearchService)(Suchdienst)
+        APModules.Sicherheit.Users.Clear()
+        APModules.Sicherheit.Users.Add(New APUser With {.ShortName = Benutzerkuerzel, .LongName = "Anna Beispiel"})
+        APModules.Sicherheit.Users.Add(New APUser With {.ShortName = "XYZ", .LongName = "Xaver Zett"})
+
+        ' The add-in's files of the server's system folder: archive server and the user's login
+        Dim system As String = Datenpfad & "System\"
+        Dim webserver As New iniWebserver(system & "Webserver.Ini", system & "Logging\")
+        webserver.Webserver = "127.0.0.1"
+        webserver.WebserverPort = Port
+        Dim benutzer As New IniUser(system & "cinox_users.csv", system & "Logging\")
+        benutzer.GetVelbenorUser(Benutzerkuerzel, IniEnum.eGetSetMode.SetMode, ArchivBenutzer)
+        benutzer.GetinxPasswort(Benutzerkuerzel, IniEnum.eGetSetMode.SetMode, ArchivPasswort)
+    End Sub
+
+    ''' <summary>
+    ''' Creates the add-in as the host does: settings, context, Initialize
+    ''' </summary>
+    Public Function AddinLaden(ByRef Initialisiert As Boolean) As InxAddin
+        Dim addin As New InxAddin()
+        addin.Settings = Einstellungen
+        addin.cobraContext = Kontext
+        Initialisiert = addin.Initialize()
+        Return addin
+    End Function
+
+End Class

@@ -1,0 +1,20 @@
+''' <summary>
+''' Beispiel.exe Port Ordner [ArchivBenutzer ArchivPasswort]: installs the host below Ordner, loads the
+''' add-in and opens its settings window
+''' </summary>
+Module Programm
+
+    Sub Main(args As String())
+        If args.Length < 2 Then
+            Console.WriteLine("Beispiel.exe Port Ordner [ArchivBenutzer ArchivPasswort]")
+            Return
+        End If
+        System.Windows.Forms.Application.EnableVisualStyles()
+        Dim host As New Host(args(1), args(0), If(args.Length > 2, args(2), "archivar"), If(args.Length > 3, args(3), "geheim"))
+        Dim initialisiert As Boolean
+        Dim addin As SelriRix.InxAddin = host.AddinLaden(initialisiert)
+        Console.WriteLine(addin.Caption & " " & addin.Name & ": Initialize = " & initialisiert)
+        addin.ShowConfigDialog()
+    End Sub
+
+End Module
