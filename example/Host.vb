@@ -36,6 +36,7 @@ Public Class Host
             schluessel.SetValue("D_InstallPath", installation)
         End Using
         File.WriteAllLines(installation & "ce.connection.ini", {"[Common]", "DataPath=" & Datenpfad})
+        File.Copy(GetType(InxAddin).Assembly.Location, installation & "VelbenorConnector.DLL", True)
 
         Schema.UnitOfWork.DatabaseName = "Beispiel"
         Schema.Tables.Add(Adressen)

@@ -31,7 +31,7 @@ End Interface
 ''' <summary>
 ''' Hosts the archive service on 127.0.0.1 and the given port; a test can host it in-process
 ''' </summary>
-<ServiceBehavior(InstanceContextMode:=InstanceContextMode.Single, ConcurrencyMode:=ConcurrencyMode.Single, IncludeExceptionDetailInFaults:=True)>
+<ServiceBehavior(InstanceContextMode:=InstanceContextMode.Single, ConcurrencyMode:=ConcurrencyMode.Single, IncludeExceptionDetailInFaults:=True, UseSynchronizationContext:=False)>
 Public Class ArchivDienst
     Implements IArchivDienst
 

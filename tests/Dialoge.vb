@@ -1,0 +1,44 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs an action of the add-in and serves every window that opens meanwhile: the window is handed
+''' to Bediener, or closed when there is none; the captions of all windows are returned
+''' </summary>
+Public Class Dialoge
+
+    Private Shared Tiefe As Integer
+
+    Public Shared Function Bedienen(Aktion As Action, Optional Bediener As Action(Of Form) = Nothing) As List(Of String)
+        Dim gesehen As New List(Of String)
+        Tiefe += 1
+        Dim eigeneTiefe As Integer = Tiefe
+        Dim bekannt As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim uhr As New Timer With {.Interval = 100}
+        AddHandler uhr.Tick, Sub()
+                                 ' Only the innermost call serves windows
+                                 If eigeneTiefe <> Tiefe Then Return
+                                 For Each fenster As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                     If bekannt.Contains(fenster) OrElse Not fenster.Visible Then Continue For
+                                     bekannt.Add(fenster)
+                                     gesehen.Add(fenster.Text)
+                                     If Bediener Is Nothing Then fenster.Close() Else fenster.BeginInvoke(Bediener, fenster)
+                                 Next
+                             End Sub
+        uhr.Start()
+        Try
+            Aktion()
+        Finally
+            uhr.Stop()
+            Tiefe -= 1
+        End Try
+        Return gesehen
+    End Function
+
+    ''' <summary>
+    ''' A control of a window by its name
+    ''' </summary>
+    Public Shared Function Element(Of T As Control)(Fenster As Control, Name As String) As T
+        Return CType(Fenster.Controls.Find(Name, True)(0), T)
+    End Function
+
+End Class
