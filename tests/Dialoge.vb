@@ -12,16 +12,22 @@ Public Class Dialoge
         Dim gesehen As New List(Of String)
         Tiefe += 1
         Dim eigeneTiefe As Integer = Tiefe
-        Dim bekannt As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim fremd As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim bekannt As New HashSet(Of Form)(fremd)
         Dim uhr As New Timer With {.Interval = 100}
         AddHandler uhr.Tick, Sub()
                                  ' Only the innermost call serves windows
                                  If eigeneTiefe <> Tiefe Then Return
                                  For Each fenster As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                     If bekannt.Contains(fenster) OrElse Not fenster.Visible Then Continue For
-                                     bekannt.Add(fenster)
-                                     gesehen.Add(fenster.Text)
-                                     If Bediener Is Nothing Then fenster.Close() Else fenster.BeginInvoke(Bediener, fenster)
+                                     If Not fenster.Visible Then Continue For
+                                     Dim neu As Boolean = bekannt.Add(fenster)
+                                     If neu Then gesehen.Add(fenster.Text)
+                                     ' A window that did not close (it waits for a message of its own) is closed again later
+                                     If Bediener Is Nothing Then
+                                         If Not fremd.Contains(fenster) Then fenster.Close()
+                                     ElseIf neu Then
+                                         fenster.BeginInvoke(Bediener, fenster)
+                                     End If
                                  Next
                              End Sub
         uhr.Start()
