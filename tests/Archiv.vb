@@ -15,7 +15,7 @@ Public Class Archiv
     Public Sub New()
         File.WriteAllLines(Ordner.Datei("archiv.ini"), {
             "[Benutzer]", "archivar=geheim", "leser=lesen",
-            "[Archiv~Ablage]", "Rechnung=Kundennummer,Datum,Betrag", "Brief=Kundennummer",
+            "[Archiv~Ablage]", "Rechnung=Kennung,Kundennummer,Datum,Betrag", "Brief=Kundennummer",
             "[Archiv~Alt]", "Akte=Nummer"})
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()

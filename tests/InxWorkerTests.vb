@@ -10,7 +10,7 @@ Public Class InxWorkerTests
             Assert.True(worker.UserVorhanden("archivar", ""))
             Assert.Equal({"Ablage", "Alt"}, worker.GetArchives())
             Assert.Equal({"Rechnung", "Brief"}, worker.GetDocumentClasses("Ablage"))
-            Assert.Equal({"Kundennummer", "Datum", "Betrag"}, worker.GetKeyWordsOnly("Ablage", "Rechnung"))
+            Assert.Equal({"Kennung", "Kundennummer", "Datum", "Betrag"}, worker.GetKeyWordsOnly("Ablage", "Rechnung"))
             Assert.Equal({"archivar", "leser"}, worker.GetUserListNurName(""))
             Assert.NotEmpty(worker.GetVersion())
             ' The licence server always refuses

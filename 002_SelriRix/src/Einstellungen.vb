@@ -54,7 +54,7 @@ Public Class Einstellungen
         ' between markers, with no keywords.
         If Configstatus = Chr(102) + Chr(97) + Chr(108) + Chr(115) + Chr(99) + Chr(104) Then
             aRetval = Chr(35) + Chr(107) + Chr(101) + Chr(105) + Chr(110) + Chr(101) + Chr(32) + Chr(69) + Chr(105) + Chr(110) + Chr(115) + Chr(116) + Chr(101) + Chr(108) + Chr(108) + Chr(117) + Chr(110) + Chr(103) + Chr(101) + Chr(110) + Chr(32) + Chr(105) + Chr(110) + Chr(32) + Chr(100) + Chr(101) + Chr(114) + Chr(32) + Chr(73) + Chr(110) + Chr(105) + Chr(32) + Chr(102) + Chr(105) + Chr(110) + Chr(100) + Chr(101) + Chr(110) + DokFeldUserLevel + Chr(35)
-        ElseIf Configstatus = "1" Then
+        ElseIf Configstatus = "konfiguriert" Then
             aRetval += Chr(10) + Chr(82) + Chr(61) + "Docuvault DMS1.0 Dokumentinfos fhinen" + Chr(10) + Chr(10) + Chr(82) + Chr(61) + Chr(35) + DokFeldUserLevel + Chr(35)
             aRetval += Chr(10) + Chr(82) + Chr(61) + Me.myini.GetSetDokfeld(DokTyp, IniEnum.DocKey.LASTCHANGE, IniEnum.eGetSetMode.GetMode, "") + Chr(10)
             aRetval += Chr(10) + Chr(82) + Chr(61) + DokTyp + Chr(10)

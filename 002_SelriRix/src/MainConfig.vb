@@ -359,7 +359,7 @@ Public Class MainConfig
         lstBoxCobraTabellen.Items.Clear()
         ItemList.Clear()
 
-        keyWords = oCobraFunctions.KeyWordslesen("#")
+        keyWords = oCobraFunctions.KeyWordslesen("FullCaption")
         Try
             ' Duplicates are removed before listing, so each field appears once. Exceptions from
             ' KeyWordslesen above are outside this Try and reach the caller. Errors from here on
@@ -409,12 +409,12 @@ Public Class MainConfig
                 ' parts, joined with "\", as the wizard and AddDocument build it.
                 Sektor = Formatting.TextFormatter.FormatKeywordClass(arr(0)) & "\" & Formatting.TextFormatter.FormatKeywordField(arr(0), arr(1))
                 statusbit = oConfig.GetSetDokfeld(Sektor, IniEnum.DocKey.CONFIGSTATUS, IniEnum.eGetSetMode.GetMode)
-                ' Button state follows CONFIGSTATUS. "konfiguriert" allows only the wizard. "neu"
-                ' and "unvollstaendig" allow only editing. Any other value, including an empty
-                ' one, allows only the wizard.
+                ' Button state follows CONFIGSTATUS. "konfiguriert", "neu" and "unvollstaendig"
+                ' allow only editing. Any other value, including an empty one, allows only the
+                ' wizard.
                 If statusbit = "konfiguriert" Then
-                    btDokConBearbeiten.Enabled = False
-                    btDokWizard.Enabled = True
+                    btDokConBearbeiten.Enabled = True
+                    btDokWizard.Enabled = False
                 ElseIf statusbit = "neu" Then
                     btDokConBearbeiten.Enabled = True
                     btDokWizard.Enabled = False
@@ -435,7 +435,7 @@ Public Class MainConfig
     Private Sub ClassChooser(ByVal Tabelle As String, ByVal Feld As String)
         Dim dokklasse As frmWizDokKlass
         ' The wizard receives table, separator and field in one string. An empty field starts a
-        ' new configuration, and "bearbeiten" reworks an existing one.
+        ' new configuration, and "editdokclass" reworks an existing one.
         dokklasse = New frmWizDokKlass(Tabelle & dCom.Separator & Feld, oConfig, dCom)
         Dim bounds As System.Drawing.Rectangle = Screen.GetBounds(dokklasse)
         With dokklasse
@@ -462,7 +462,7 @@ Public Class MainConfig
         If meldung = DialogResult.Yes Then
             Me.Cursor = Cursors.WaitCursor
             btDokConBearbeiten.Enabled = False
-            ClassChooser(lstBoxCobraTabellen.SelectedItem.ToString, "bearbeiten")
+            ClassChooser(lstBoxCobraTabellen.SelectedItem.ToString, "editdokclass")
             Me.Cursor = Cursors.Default
             btDokConBearbeiten.Enabled = True
         End If

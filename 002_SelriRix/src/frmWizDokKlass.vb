@@ -307,7 +307,7 @@ Public Class frmWizDokKlass
         Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.LASTCHANGE, IniEnum.eGetSetMode.SetMode, tool.Zeitstring(tool.eZeit.DatumUhrzeit))
         Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.ARCHIVDB, IniEnum.eGetSetMode.SetMode, Me.cmbArchiveDb.Text)
         Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.SetMode, Me.cmbDokumentenklasse.Text)
-        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.CONFIGSTATUS, IniEnum.eGetSetMode.SetMode, "bearbeitet")
+        Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.CONFIGSTATUS, IniEnum.eGetSetMode.SetMode, "konfiguriert")
         Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.IDENTIFIERFELD, IniEnum.eGetSetMode.SetMode, Me.cmbIdentifierWaehlen.Text)
         Me.iniMain.GetSetDokfeld(Me.IdentifierName, IniEnum.DocKey.FIELDFULLCAPTION, IniEnum.eGetSetMode.SetMode, Me.dokname)
 
@@ -340,7 +340,7 @@ Public Class frmWizDokKlass
                     ' throws. The save then stops after the single-value settings above have
                     ' already been written, and SetSchlagwoerter is not reached.
                     SchlagWortsplit = velbenorFeldname.Split(CChar("."))
-                    Schlagwortliste.Add(cobraFeldname + SysInfo.Separator + TextFormatter.FormatKeywordClass(SchlagWortsplit(0)) + " " + TextFormatter.FormatKeywordField(SchlagWortsplit(0), SchlagWortsplit(1)))
+                    Schlagwortliste.Add(cobraFeldname + SysInfo.Separator + TextFormatter.FormatKeywordClass(SchlagWortsplit(0)) + "." + TextFormatter.FormatKeywordField(SchlagWortsplit(0), SchlagWortsplit(1)))
                 Else
                     Schlagwortliste.Add(cobraFeldname + SysInfo.Separator + velbenorFeldname)
                 End If
@@ -491,7 +491,7 @@ Public Class frmWizDokKlass
                         ' Stored values without the prefix are split at the period again and
                         ' converted for display before they are compared with the combo items.
                         Dim partialstr() As String = splitstr(1).Split("."c)
-                        valuestr = TextFormatter.FormatKeywordClass(partialstr(0)) + " " + TextFormatter.FormatKeywordField(partialstr(0), partialstr(1))
+                        valuestr = TextFormatter.FormatKeywordClass(partialstr(0)) + "." + TextFormatter.FormatKeywordField(partialstr(0), partialstr(1))
                     Else
                         valuestr = splitstr(1)
                     End If

@@ -435,7 +435,8 @@ Public Class velbenorHelper
                         If KeywordString1.StartsWith(_ZalbefenSysInfo.KeywordPrefix) Then
                             For i = 0 To keywords.Count - 1
                                 If keywords(i).KeywordDef.DmsKeywordType <> DmsKeywordType.Date Then
-                                    If _ZalbefenSysInfo.KeywordPrefix & KeywordString1 = keywords(i).KeywordName Then
+                                    ' A prefixed entry is prefix, category path and name, as CobraSchlagWoerterlesen builds it; its last part is the keyword's name.
+                                    If aryKeyword1(aryKeyword1.Length - 1) = keywords(i).KeywordName Then
                                         '' check Datum
                                         KeywordSrtingTmp = CheckDateString(keywords(i).KeywordValue)
                                         KeywordString = KeywordString & _IniSettings.GetSetDokfeld(CobraDokFeldLogical, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, "") & "#" & KeywordString0 & "=" & KeywordSrtingTmp & _ZalbefenSysInfo.Separator

@@ -46,8 +46,7 @@ Namespace DrataNo
         ''' </summary>
         Public Property DllRootPfad As String = Path.Combine(Path.GetTempPath(), "VelbenorData")
 
-        Private ReadOnly _Binding As Channels.CustomBinding
-        Private ReadOnly _Adresse As EndpointAddress
+        Private ReadOnly _Dienst As IvelbenorService
         Private ReadOnly _Auth As String
         Private ReadOnly _Geraet As String
         Private ReadOnly _LogPfad As String
@@ -57,11 +56,10 @@ Namespace DrataNo
             Dim binding As New BasicHttpBinding()
             binding.MaxReceivedMessageSize = Integer.MaxValue
             binding.ReaderQuotas.MaxStringContentLength = Integer.MaxValue
-            ' Every call gets a connection of its own, which is closed after the reply
-            _Binding = New Channels.CustomBinding(binding)
-            _Binding.Elements.Find(Of Channels.HttpTransportBindingElement)().KeepAliveEnabled = False
             If Not Server.Contains("://") Then Server = "http://" & Server
-            _Adresse = New EndpointAddress(Server & ":" & Port & "/velbenorService")
+            Dim adresse As New EndpointAddress(Server & ":" & Port & "/velbenorService")
+            Dim fabrik As New ChannelFactory(Of IvelbenorService)(binding, adresse)
+            _Dienst = fabrik.CreateChannel()
             _Auth = User & Constants.Separator & Passwort
             _Geraet = ClientName & Constants.Separator & Environment.MachineName & Constants.Separator & Environment.UserName
             _LogPfad = LogPfad
@@ -70,19 +68,19 @@ Namespace DrataNo
 #Region "Anfragen"
 
         Public Function GetVersion() As String
-            Return Kanal(Function(d) d.GetVersion())
+            Return OhneFensterKontext(Function() _Dienst.GetVersion())
         End Function
 
         Public Function GetLizenzen() As List(Of String)
-            Return Werte(Anfrage(Function(d, s) d.GetLicences(_Auth, s)))
+            Return Werte(Anfrage(Function(s) _Dienst.GetLicences(_Auth, s)))
         End Function
 
         Public Function GetArchives() As List(Of String)
-            Return Werte(Anfrage(Function(d, s) d.GetArchives(_Auth, s)))
+            Return Werte(Anfrage(Function(s) _Dienst.GetArchives(_Auth, s)))
         End Function
 
         Public Function GetDocumentClasses(Archiv As String) As List(Of String)
-            Return Werte(Anfrage(Function(d, s) d.GetDocumentClasses(_Auth, s, Archiv)))
+            Return Werte(Anfrage(Function(s) _Dienst.GetDocumentClasses(_Auth, s, Archiv)))
         End Function
 
         ''' <summary>
@@ -90,14 +88,14 @@ Namespace DrataNo
         ''' </summary>
         Public Function GetKeyWordsOnly(Archiv As String, Dokumentenklasse As String) As List(Of String)
             Dim liste As New List(Of String)
-            For Each satz As String() In Saetze(Anfrage(Function(d, s) d.GetKeyWords(_Auth, s, Archiv)))
+            For Each satz As String() In Saetze(Anfrage(Function(s) _Dienst.GetKeyWords(_Auth, s, Archiv)))
                 If satz(0) = Dokumentenklasse Then liste.Add(satz(1))
             Next
             Return liste
         End Function
 
         Public Function GetUserListNurName(Archiv As String) As List(Of String)
-            Return Werte(Anfrage(Function(d, s) d.GetUserlist(_Auth, s, Archiv)))
+            Return Werte(Anfrage(Function(s) _Dienst.GetUserlist(_Auth, s, Archiv)))
         End Function
 
         ''' <summary>
@@ -119,7 +117,7 @@ Namespace DrataNo
         ''' </summary>
         Public Function SearchDocument(Archiv As String, Suchstring As String, Rueckgabefelder As String, Methode As String) As List(Of Documents)
             Dim liste As New List(Of Documents)
-            For Each satz As String() In Saetze(Anfrage(Function(d, s) d.Search(_Auth, s, Archiv, Suchstring, Rueckgabefelder, False, Methode)))
+            For Each satz As String() In Saetze(Anfrage(Function(s) _Dienst.Search(_Auth, s, Archiv, Suchstring, Rueckgabefelder, False, Methode)))
                 liste.Add(New Documents With {.ID = satz(0)})
             Next
             Return liste
@@ -127,7 +125,7 @@ Namespace DrataNo
 
         Public Function SearchDocumentExt(Archiv As String, Suchstring As String, Rueckgabefelder As String, Methode As String) As List(Of DocumentsExt)
             Dim liste As New List(Of DocumentsExt)
-            For Each satz As String() In Saetze(Anfrage(Function(d, s) d.SearchExt(_Auth, s, Archiv, Suchstring, Rueckgabefelder, False, Methode)))
+            For Each satz As String() In Saetze(Anfrage(Function(s) _Dienst.SearchExt(_Auth, s, Archiv, Suchstring, Rueckgabefelder, False, Methode)))
                 ' ID, properties, fulltext, then the values of the requested fields
                 liste.Add(New DocumentsExt With {
                     .ID = satz(0),
@@ -155,11 +153,11 @@ Namespace DrataNo
         End Function
 
         Public Function GetDocumentPropertiesClass(Archiv As String, DokumentId As Integer) As DokProperties
-            Return GetDocumentPropertyClassBuilder(Saetze(Anfrage(Function(d, s) d.GetDocumentProperties(_Auth, s, Archiv, CStr(DokumentId))))(0).ToList())
+            Return GetDocumentPropertyClassBuilder(Saetze(Anfrage(Function(s) _Dienst.GetDocumentProperties(_Auth, s, Archiv, CStr(DokumentId))))(0).ToList())
         End Function
 
         Public Function GetIdFromGuid(Archiv As String, DokGuid As String) As String
-            Return Werte(Anfrage(Function(d, s) d.GetID(_Auth, s, Archiv, DokGuid)))(0)
+            Return Werte(Anfrage(Function(s) _Dienst.GetID(_Auth, s, Archiv, DokGuid)))(0)
         End Function
 
         ''' <summary>
@@ -168,7 +166,7 @@ Namespace DrataNo
         Public Function GetDokument(Archiv As String, DokumentId As Integer) As String
             Dim eigenschaften As DokProperties = GetDocumentPropertiesClass(Archiv, DokumentId)
             ' The content comes as Base64 text, not URL-encoded
-            Dim inhalt As String = Anfrage(Function(d, s) d.GetDocumentBinary(_Auth, s, Archiv, CStr(DokumentId)))
+            Dim inhalt As String = Anfrage(Function(s) _Dienst.GetDocumentBinary(_Auth, s, Archiv, CStr(DokumentId)))
             Dim ordner As String = Path.Combine(DllRootPfad, CStr(DokumentId))
             Directory.CreateDirectory(ordner)
             Dim datei As String = Path.Combine(ordner, eigenschaften.Dateiname)
@@ -187,8 +185,8 @@ Namespace DrataNo
             Try
                 Dim name As String = Path.GetFileName(Dateiname)
                 Dim inhalt As String = Convert.ToBase64String(File.ReadAllBytes(Dateiname))
-                Anfrage(Function(d, s) d.SendFile(_Auth, s, name, inhalt, False))
-                Anfrage(Function(d, s) d.SendFileFromFolderToArchive(_Auth, s, Archiv, name, Schlagworte, Volltext))
+                Anfrage(Function(s) _Dienst.SendFile(_Auth, s, name, inhalt, False))
+                Anfrage(Function(s) _Dienst.SendFileFromFolderToArchive(_Auth, s, Archiv, name, Schlagworte, Volltext))
                 Return True
             Catch ex As Exception
                 LogSchreiben("createBinaryDocument " & Dateiname & ": " & ex.Message)
@@ -203,20 +201,23 @@ Namespace DrataNo
         ''' <summary>
         ''' Logs in once with SayHello, then makes the call with the session; a refusal throws
         ''' </summary>
-        Private Function Anfrage(Aufruf As Func(Of IvelbenorService, String, String)) As String
-            If _Session Is Nothing Then _Session = Pruefen(Kanal(Function(d) d.SayHello(_Auth, _Geraet)))
-            Return Pruefen(Kanal(Function(d) Aufruf(d, _Session)))
+        Private Function Anfrage(Aufruf As Func(Of String, String)) As String
+            If _Session Is Nothing Then _Session = Pruefen(OhneFensterKontext(Function() _Dienst.SayHello(_Auth, _Geraet)))
+            Return Pruefen(OhneFensterKontext(Function() Aufruf(_Session)))
         End Function
 
         ''' <summary>
-        ''' One call on a channel of its own, closed afterwards so that its connection is free again
+        ''' Mono's WCF client completes a call through the synchronization context of the calling
+        ''' thread; on a window's thread, which waits for the reply, that never happens. So the call
+        ''' runs without it.
         ''' </summary>
-        Private Function Kanal(Aufruf As Func(Of IvelbenorService, String)) As String
-            Dim fabrik As New ChannelFactory(Of IvelbenorService)(_Binding, _Adresse)
+        Private Shared Function OhneFensterKontext(Aufruf As Func(Of String)) As String
+            Dim kontext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+            Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
             Try
-                Return Aufruf(fabrik.CreateChannel())
+                Return Aufruf()
             Finally
-                fabrik.Abort()
+                Threading.SynchronizationContext.SetSynchronizationContext(kontext)
             End Try
         End Function
 

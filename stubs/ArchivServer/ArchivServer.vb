@@ -262,7 +262,8 @@ Public Class ArchivDienst
     Public Function GetID(Auth As String, Session As String, Archiv As String, UID As String) As String Implements IArchivDienst.GetID
         Dim fehlerText As String = ArchivPruefen(Session, Archiv)
         If fehlerText IsNot Nothing Then Return fehlerText
-        Dim id As String = Dokumente(Archiv).FirstOrDefault(Function(i) String.Equals(Eigenschaft(i, "InxDokGuid"), UID, StringComparison.OrdinalIgnoreCase))
+        Dim gesucht As Guid
+        Dim id As String = If(Guid.TryParse(UID, gesucht), Dokumente(Archiv).FirstOrDefault(Function(i) Guid.Parse(Eigenschaft(i, "InxDokGuid")) = gesucht), Nothing)
         Return If(id Is Nothing, Fehler & "unknown document " & UID, Liste({id}))
     End Function
 
