@@ -76,4 +76,23 @@ Public Class Host
         Return addin
     End Function
 
+    ''' <summary>
+    ''' Stores a file in the configured document field as AddDocument does behind the licence gate,
+    ''' with the source chosen in the add-in's chooser and the address's customer number, and
+    ''' fetches it again from the archive; returns the fetched file's path (Nothing when cancelled)
+    ''' </summary>
+    Public Function DokumentAblegenUndHolen(Datei As String) As String
+        Dim info As New ZalbefenSysinfo With {.UserShortname = Benutzerkuerzel, .CobraDatabaseName = Schema.UnitOfWork.DatabaseName}
+        info.ReNewInfos()
+        Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
+        Dim quelle As New frmInoxScanOrFile
+        quelle.ShowDialog()
+        If quelle.AddDokumentQuelle = IniEnum.DokumentenQuellen.DokumentZuordnungAbgebrochen Then Return Nothing
+        Dim feld As String = Adressen.LogicalName & "\" & Dokumentfeld.LogicalName
+        Dim kennung As String = "0" & info.ZalbefenSeparator & Guid.NewGuid().ToString() & info.ZalbefenSeparator & feld
+        Dim kundennummer As New DmsKeyword With {.KeywordDef = Einstellungen.DocumentFieldInfos(0).DmsKeywordDefs(0), .KeywordName = "Kundennummer", .KeywordValue = "4711"}
+        If Not helper.AddDokumentBinary(Datei, feld, kennung, quelle.AddDokumentQuelle, {kundennummer}) Then Return Nothing
+        Return helper.GetDokumentFromArchiv(kennung)
+    End Function
+
 End Class

@@ -1,12 +1,13 @@
 ''' <summary>
-''' Beispiel.exe Port Ordner [ArchivBenutzer ArchivPasswort]: installs the host below Ordner, loads the
-''' add-in and opens its settings window
+''' Beispiel.exe Port Ordner [ArchivBenutzer ArchivPasswort [Datei]]: installs the host below Ordner, loads
+''' the add-in and opens its settings window; then stores Datei in the configured document field and
+''' fetches it again
 ''' </summary>
 Module Programm
 
     Sub Main(args As String())
         If args.Length < 2 Then
-            Console.WriteLine("Beispiel.exe Port Ordner [ArchivBenutzer ArchivPasswort]")
+            Console.WriteLine("Beispiel.exe Port Ordner [ArchivBenutzer ArchivPasswort [Datei]]")
             Return
         End If
         System.Windows.Forms.Application.EnableVisualStyles()
@@ -15,6 +16,7 @@ Module Programm
         Dim addin As SelriRix.InxAddin = host.AddinLaden(initialisiert)
         Console.WriteLine(addin.Caption & " " & addin.Name & ": Initialize = " & initialisiert)
         addin.ShowConfigDialog()
+        If args.Length > 4 Then Console.WriteLine("Aus dem Archiv geholt: " & host.DokumentAblegenUndHolen(args(4)))
     End Sub
 
 End Module
