@@ -81,7 +81,7 @@ Public Class DokumentTests
             Assert.True(helper.AddDokumentBinary(datei, "ADRESSEN\DOKUMENT", kennung, IniEnum.DokumentenQuellen.Dokument, {schlagwort}))
 
             Dim treffer = archiv.Worker().SearchDocumentExt("Ablage", "@Rechnung#Kundennummer#4711", "@Rechnung#Kennung", "ILIKE")
-            Assert.Equal(kennung & vbCr, treffer.Single().Keywords)
+            Assert.Equal(kennung & vbCr, treffer.Single().Text)
 
             ' Open by each kind of identifier
             For Each art As String In {kennung, "1|" & treffer(0).ID & "|Ablage", "3|" & Guid.Parse(treffer(0).Properties.Split("#"c)(5)).ToString("N") & "|Ablage"}

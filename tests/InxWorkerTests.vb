@@ -42,8 +42,8 @@ Public Class InxWorkerTests
             ' Alternatives on one field, a date range on another
             Dim treffer = worker.SearchDocumentExt("Ablage", "DK:Rechnung#Kundennummer#X#DK:Rechnung#Kundennummer#K-4711#DK:Rechnung#Datum#IGT:01#01#2020=IST:31#12#2020", "DK:Rechnung#Betrag#DK:Rechnung#Kundennummer", "ILIKE")
             Assert.Single(treffer)
-            Assert.Equal("12,50" & vbCr & "K-4711" & vbCr, treffer(0).Keywords)
-            Assert.Equal("Volltext" & vbCr, treffer(0).Text)
+            Assert.Equal("Betrag" & vbCr & "Kundennummer" & vbCr, treffer(0).Keywords)
+            Assert.Equal("12,50" & vbCr & "K-4711" & vbCr, treffer(0).Text)
             Assert.Empty(worker.SearchDocumentExt("Ablage", "DK:Rechnung#Datum#IGT:17#05#2020", "", "ILIKE"))
 
             Dim eigenschaften = worker.GetDocumentPropertyClassBuilder(treffer(0).Properties.Split("#"c).ToList())

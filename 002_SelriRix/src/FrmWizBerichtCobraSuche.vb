@@ -857,10 +857,10 @@ Sie haben die Möglichkeit Berichte für Cobra Suche Menü erstellen"
 		For GridRow = 0 To dgvSpalten.Rows.Count - 1
 			Dim spaltenName As String = dgvSpalten.Rows(GridRow).Cells(0).Value
 			Dim spaltentyp As String = SpaltentypNummer(dgvSpalten.Rows(GridRow).Cells(1).Value)
-			' Each row becomes name & "Spaltentyp" & type & Separator. The type is the
+			' Each row becomes name & "=" & type & Separator. The type is the
 			' IniEnum.Spaltentyp value from SpaltentypNummer, converted to its numeric string, so
-			' a row "Betrag" whose type converts to "1" yields "BetragSpaltentyp1".
-			newStr = newStr & spaltenName & "Spaltentyp" & spaltentyp & _zalbefenSysInfo.Separator
+			' a row "Betrag" whose type converts to "1" yields "Betrag=1".
+			newStr = newStr & spaltenName & "=" & spaltentyp & _zalbefenSysInfo.Separator
 
 		Next
 		' Only one character is removed, which matches the trailing separator only when the

@@ -1137,8 +1137,8 @@ Public Class FrmWizBerichtFreieWahl
     End Sub
 
     ''' <summary>
-    ''' Each row becomes Name=Number followed by a comma. CStr of the enum gives its integer value:
-    ''' a row Betrag whose type has value 1 gives "Betrag=1,".
+    ''' Each row becomes Name=Number followed by Separator. CStr of the enum gives its integer value:
+    ''' a row Betrag whose type has value 1 gives "Betrag=1".
     ''' </summary>
     Private Function SpaltentypenVorbereitung(ByVal o As DataGridView) As Object
 
@@ -1150,7 +1150,7 @@ Public Class FrmWizBerichtFreieWahl
         For i As Integer = 0 To o.Rows.Count - 1
             Spaltenname = o.Rows(i).Cells(0).Value
             Spaltentyp = CStr(SpaltentypNummer(o.Rows(i).Cells(1).Value))
-            strRet &= Spaltenname & "=" & Spaltentyp & ","
+            strRet &= Spaltenname & "=" & Spaltentyp & objZalbefenSysInfo.Separator
         Next i
 
         ' The last character is cut only when the string ends with objZalbefenSysInfo.Separator.

@@ -543,9 +543,10 @@ Public Class InxAddin
 
                 Dim docPath As String = inxHelper.GetDokumentFromArchiv(searchResult.Identifier)
                 If File.Exists(docPath) Then
-                    ' The filter pattern uses the document's own extension. For example,
-                    ' report.docx gives "*.docx".
-                    inxHelper.DateiSpeichernDialog(IO.Path.GetFileName(docPath), "Pdf-Files(*.pdf)|*" + IO.Path.GetExtension(docPath))
+                    ' The filter uses the document's own extension; the document is copied to the
+                    ' chosen path. For example, report.docx gives "*.docx".
+                    Dim zielPfad As String = inxHelper.DateiSpeichernDialog(IO.Path.GetFileName(docPath), IO.Path.GetExtension(docPath).TrimStart("."c))
+                    If zielPfad <> String.Empty Then File.Copy(docPath, zielPfad, True)
                 End If
             Case CByte(3)
 
@@ -560,6 +561,7 @@ Public Class InxAddin
                         win.DateiPfadfüerAnhang(fullDocumentpath)
                         win.SetBetreffInput("")
                         win.SetTitel("Datei senden: " + IO.Path.GetFileName(fullDocumentpath), "Datei senden: " + IO.Path.GetFileName(fullDocumentpath) + "")
+                        win.ShowDialog()
 
                     End If
 

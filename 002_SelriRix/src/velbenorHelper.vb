@@ -124,9 +124,8 @@ Public Class velbenorHelper
                 Dim aryFormatStrings As String() = _IniSearch.SPALTENTYPEN.Split(_ZalbefenSysInfo.Separator)
                 Dim ListFieldString As String = CreateListFieldString(_IniSearch.LISTFIELDS, _IniSearch.DOKUMENTKLASSE)
                 Dim searchitemstring As String = CreateFilterSearchString(_IniSearch, FromDate, ToDate)
-                ' Captions are split on "|" independently of Separator, so the caption count can
-                ' differ from the number of requested fields.
-                Dim aryHeaderstring As String() = _IniSearch.LISTFIELDS.Split("|")
+                ' One caption per requested field, as the wizards join LISTFIELDS with Separator.
+                Dim aryHeaderstring As String() = _IniSearch.LISTFIELDS.Split(_ZalbefenSysInfo.Separator)
                 Dim listCaption As List(Of String) = aryHeaderstring.ToList()
 
 
@@ -207,7 +206,7 @@ Public Class velbenorHelper
             ' Query starten und in Queryresult konvertieren
             Dim aryFormatStrings As String() = _IniSearch.SPALTENTYPEN.Split(_ZalbefenSysInfo.Separator)
             Dim ListFieldString As String = CreateListFieldString(_IniSearch.LISTFIELDS, _IniSearch.DOKUMENTKLASSE)
-            Dim aryHeaderstring As String() = _IniSearch.LISTFIELDS.Split("|")
+            Dim aryHeaderstring As String() = _IniSearch.LISTFIELDS.Split(_ZalbefenSysInfo.Separator)
             Dim listCaption As List(Of String) = aryHeaderstring.ToList()
 
 

@@ -16,9 +16,9 @@ Namespace DrataNo
         End Class
 
         ''' <summary>
-        ''' A search hit: Keywords holds the values of the requested fields, Text the fulltext
-        ''' lines, each ended by a carriage return; Properties the values of Constants.DokProperties
-        ''' in their order, joined by "#".
+        ''' A search hit: Keywords holds the names of the requested fields, Text their values, each
+        ''' ended by a carriage return; Properties the values of Constants.DokProperties in their
+        ''' order, joined by "#".
         ''' </summary>
         Public Class DocumentsExt
             Public Property ID As String
@@ -126,12 +126,13 @@ Namespace DrataNo
         Public Function SearchDocumentExt(Archiv As String, Suchstring As String, Rueckgabefelder As String, Methode As String) As List(Of DocumentsExt)
             Dim liste As New List(Of DocumentsExt)
             For Each satz As String() In Saetze(Anfrage(Function(s) _Dienst.SearchExt(_Auth, s, Archiv, Suchstring, Rueckgabefelder, False, Methode)))
-                ' ID, properties, fulltext, then the values of the requested fields
+                ' ID, properties, then name and value of each requested field
+                Dim felder As String() = satz.Skip(2).ToArray()
                 liste.Add(New DocumentsExt With {
                     .ID = satz(0),
                     .Properties = satz(1),
-                    .Text = Zeilen(satz(2).Split(New Char() {ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)),
-                    .Keywords = Zeilen(satz.Skip(3))})
+                    .Keywords = Zeilen(felder.Where(Function(f, i) i Mod 2 = 0)),
+                    .Text = Zeilen(felder.Where(Function(f, i) i Mod 2 = 1))})
             Next
             Return liste
         End Function

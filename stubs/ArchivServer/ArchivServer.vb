@@ -209,7 +209,8 @@ Public Class ArchivDienst
             Next
             Return True
         End If
-        If Methode = "ILIKE" Then Return Gespeichert.IndexOf(Gesucht, StringComparison.OrdinalIgnoreCase) >= 0
+        ' ILIKE takes "\" as escape character, as a LIKE pattern does
+        If Methode = "ILIKE" Then Return Gespeichert.IndexOf(Regex.Replace(Gesucht, "\\(.)", "$1"), StringComparison.OrdinalIgnoreCase) >= 0
         Return Gespeichert.StartsWith(Gesucht, StringComparison.OrdinalIgnoreCase)
     End Function
 
@@ -228,13 +229,13 @@ Public Class ArchivDienst
     End Function
 
     ''' <summary>
-    ''' Per hit: ID, properties joined by "#", fulltext, then the values of the requested fields
+    ''' Per hit: ID, properties joined by "#", then name and value of each requested field
     ''' </summary>
     Public Function SearchExt(Auth As String, Session As String, Archiv As String, SearchString As String, DocumentClass As String, Encryption As Boolean, ANDOROR As String) As String Implements IArchivDienst.SearchExt
         Dim fehlerText As String = ArchivPruefen(Session, Archiv)
         If fehlerText IsNot Nothing Then Return fehlerText
         Dim felder As List(Of String) = Begriffe(DocumentClass).Select(Function(b) b(1)).ToList()
-        Return Antwort(Treffer(Archiv, SearchString, ANDOROR).Select(Function(id) New String() {id, String.Join("#", Eigenschaften(id)), tool.INI_Read("Volltext", "Text", "", DokumentIni(id))}.Concat(felder.Select(Function(f) Schlagwort(id, f)))))
+        Return Antwort(Treffer(Archiv, SearchString, ANDOROR).Select(Function(id) New String() {id, String.Join("#", Eigenschaften(id))}.Concat(felder.SelectMany(Function(f) {f, Schlagwort(id, f)}))))
     End Function
 
 #End Region
@@ -309,7 +310,6 @@ Public Class ArchivDienst
         tool.INI_Write("Eigenschaften", Constants.DokProperties.DateiablageDatum.ToString(), Date.Now.ToString("yyyy-MM-dd HH:mm:ss"), ini)
         tool.INI_Write("Eigenschaften", Constants.DokProperties.Computername.ToString(), sitzung(2), ini)
         tool.INI_Write("Eigenschaften", Constants.DokProperties.ComputernameUsername.ToString(), sitzung(2) & "\" & sitzung(3), ini)
-        tool.INI_Write("Volltext", "Text", Fulltext, ini)
         File.Move(quelle, Path.ChangeExtension(ini, ".dat"))
         Return Liste({id})
     End Function
