@@ -1,0 +1,114 @@
+Imports Cobra.Common.Database.Data
+Imports Cobra.Common.DocumentManagement
+Imports SelriRix
+
+''' <summary>
+''' Saved searches run as Query runs them behind the licence gate, and acting on a hit (jobs 10 to 12)
+''' </summary>
+Public Class SucheTests
+
+    Private Shared Function Ablegen(archiv As Archiv, Kundennummer As String, Datum As Date, Kennung As String) As String
+        Dim datei As String = archiv.Ordner.Datei(Kundennummer & ".txt")
+        File.WriteAllText(datei, "Rechnung " & Kundennummer)
+        Assert.True(archiv.Worker().createBinaryDocument(datei, "Ablage", "Rechnung#Kundennummer=" & Kundennummer & "#Rechnung#Datum=" & Datum.ToString() & "#Rechnung#Kennung=" & Kennung & "#", ""))
+        Return datei
+    End Function
+
+    ''' <summary>
+    ''' A search ini as the wizards write it: list fields, column types, archive and class
+    ''' </summary>
+    Private Shared Function Suche(info As ZalbefenSysinfo, Name As String, Berichtstyp As IniEnum.AwlInoxSearch) As IniSearch
+        Dim ini As New IniSearch(info.CobraServerBenutzerPfad & Name & ".xml", info.SystemLogfad)
+        ini.CAPTION = Name
+        ini.Berichtstyp = Berichtstyp.ToString()
+        ini.ARCHIVDB = "Ablage"
+        ini.DOKUMENTKLASSE = "Rechnung"
+        ini.LISTFIELDS = "Kundennummer#Datum"
+        ini.SPALTENTYPEN = "Kundennummer=1#Datum=2"
+        ini.RECHERCHEBEDINGUNG = IniEnum.UndOder.Und.ToString()
+        Return ini
+    End Function
+
+    <Fact>
+    Public Sub Freie_Suche_nach_Filter_und_Zeitraum()
+        Using archiv As New Archiv, ordner As New TestOrdner
+            Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
+            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
+            info.ReNewInfos()
+            Ablegen(archiv, "4711", New Date(2020, 5, 17), "a")
+            Ablegen(archiv, "4712", New Date(2021, 5, 17), "b")
+            Ablegen(archiv, "5000", New Date(2020, 6, 1), "c")
+            Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
+            ini.DATUMSFELD = "Datum"
+            ini.GetSetSuchfeld("Kundennummer", IniEnum.eGetSetMode.SetMode, "47")
+
+            Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
+            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.xml", Nothing, New Date(2020, 1, 1), New Date(2020, 12, 31), Nothing, Nothing)
+            Dim treffer = ergebnis.SearchResultItems.Single()
+            Assert.Equal({"Kundennummer", "Datum"}, ergebnis.ResultColumnNames)
+            Assert.Equal(GetType(Integer), ergebnis.GetColumnTyp("Kundennummer"))
+            Assert.Equal(GetType(DateTime), ergebnis.GetColumnTyp("Datum"))
+            Assert.Equal(4711, treffer.GetValue("Kundennummer"))
+            Assert.Equal(New Date(2020, 5, 17), treffer.GetValue("Datum"))
+            Assert.StartsWith("1|", treffer.Identifier)
+            Assert.Equal("Rechnung 4711", File.ReadAllText(helper.GetDokumentFromArchiv(treffer.Identifier)))
+
+            ' Without hits the search gives nothing
+            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.xml", Nothing, New Date(2022, 1, 1), New Date(2022, 12, 31), Nothing, Nothing))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Cobra_Suche_findet_die_Dokumente_der_Adressen()
+        Using archiv As New Archiv, ordner As New TestOrdner
+            Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
+            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
+            info.ReNewInfos()
+            Dim einstellungen As New IniSettings(info.IniInxSettings, info.SystemLogfad)
+            einstellungen.GetSetDokfeld("ADRESSEN\DOKUMENT", IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.SetMode, "Rechnung")
+            einstellungen.GetSetDokfeld("ADRESSEN\DOKUMENT", IniEnum.DocKey.IDENTIFIERFELD, IniEnum.eGetSetMode.SetMode, "Kennung")
+            Dim kennung As String = "0|" & Guid.NewGuid().ToString() & "|ADRESSEN\DOKUMENT"
+            Ablegen(archiv, "4711", New Date(2020, 5, 17), kennung)
+            Ablegen(archiv, "4712", New Date(2020, 5, 17), "0|" & Guid.NewGuid().ToString() & "|ADRESSEN\DOKUMENT")
+            Dim adresse As New Address()
+            adresse.Dokumente.Add(New DocumentSearchDescriptor With {.DocumentField = host.Dokumentfeld, .Identifier = kennung})
+            host.Suchdienst.Adressen(AdressScope.AdressScope_Address) = New List(Of Address) From {adresse}
+            Dim ini As IniSearch = Suche(info, "Kunde", IniEnum.AwlInoxSearch.CobraFeldwerte)
+            ini.CobraDokTabelleReal = "ADRESSEN\DOKUMENT"
+            ini.CobraDokTabelleShow = "Adressen.Dokument"
+
+            Dim helper As New velbenorHelper(info, einstellungen)
+            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.xml", AdressScope.AdressScope_Address, Date.MinValue, Date.MinValue, {adresse}, adresse)
+            Assert.Equal(4711, ergebnis.SearchResultItems.Single().GetValue("Kundennummer"))
+            ' No scope, or a scope without documents, gives nothing
+            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.xml", AdressScope.None, Date.MinValue, Date.MinValue, Nothing, Nothing))
+            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.xml", AdressScope.AdressScope_Group, Date.MinValue, Date.MinValue, Nothing, Nothing))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Treffer_versenden()
+        Using ordner As New TestOrdner
+            Dim datei As String = ordner.Datei("rechnung.txt")
+            File.WriteAllText(datei, "Rechnung 4711")
+            ' As ExecuteMenuItem builds the mail window
+            Dim win As New Mailing.MailSender
+            win.DateiPfadfüerAnhang(datei)
+            win.SetBetreffInput("")
+            win.SetTitel("Datei senden: rechnung.txt", "Datei senden: rechnung.txt")
+            Dim meldungen As New List(Of String)
+            Dim mail As String = Postfach.EineMailEmpfangen(Sub() Dialoge.Bedienen(Sub() win.ShowDialog(),
+                Sub(f)
+                    If Not TypeOf f Is Mailing.MailSender Then meldungen.Add(f.Controls.Cast(Of Control)().Aggregate("", Function(t, c) t & c.Text)) : f.Close() : Return
+                    Dialoge.Element(Of TextBox)(f, "txtVon").Text = "anna@example.org"
+                    Dialoge.Element(Of TextBox)(f, "txtAn").Text = "kunde@example.org"
+                    Dialoge.Element(Of Button)(f, "btSenden").PerformClick()
+                    f.Close()
+                End Sub))
+            Assert.Empty(meldungen)
+            Assert.Contains("kunde@example.org", mail)
+            Assert.Contains("rechnung.txt", mail)
+        End Using
+    End Sub
+
+End Class
