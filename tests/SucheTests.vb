@@ -18,7 +18,7 @@ Public Class SucheTests
     ''' A search ini as the wizards write it: list fields, column types, archive and class
     ''' </summary>
     Private Shared Function Suche(info As ZalbefenSysinfo, Name As String, Berichtstyp As IniEnum.AwlInoxSearch) As IniSearch
-        Dim ini As New IniSearch(info.CobraServerBenutzerPfad & Name & ".xml", info.SystemLogfad)
+        Dim ini As New IniSearch(info.CobraServerBenutzerPfad & Name & ".ini", info.SystemLogfad)
         ini.CAPTION = Name
         ini.Berichtstyp = Berichtstyp.ToString()
         ini.ARCHIVDB = "Ablage"
@@ -43,7 +43,7 @@ Public Class SucheTests
             ini.GetSetSuchfeld("Kundennummer", IniEnum.eGetSetMode.SetMode, "47")
 
             Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
-            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.xml", Nothing, New Date(2020, 1, 1), New Date(2020, 12, 31), Nothing, Nothing)
+            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, New Date(2020, 1, 1), New Date(2020, 12, 31), Nothing, Nothing)
             Dim treffer = ergebnis.SearchResultItems.Single()
             Assert.Equal({"Kundennummer", "Datum"}, ergebnis.ResultColumnNames)
             Assert.Equal(GetType(Integer), ergebnis.GetColumnTyp("Kundennummer"))
@@ -54,7 +54,7 @@ Public Class SucheTests
             Assert.Equal("Rechnung 4711", File.ReadAllText(helper.GetDokumentFromArchiv(treffer.Identifier)))
 
             ' Without hits the search gives nothing
-            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.xml", Nothing, New Date(2022, 1, 1), New Date(2022, 12, 31), Nothing, Nothing))
+            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, New Date(2022, 1, 1), New Date(2022, 12, 31), Nothing, Nothing))
         End Using
     End Sub
 
@@ -78,11 +78,11 @@ Public Class SucheTests
             ini.CobraDokTabelleShow = "Adressen.Dokument"
 
             Dim helper As New velbenorHelper(info, einstellungen)
-            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.xml", AdressScope.AdressScope_Address, Date.MinValue, Date.MinValue, {adresse}, adresse)
+            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.ini", AdressScope.AdressScope_Address, Date.MinValue, Date.MinValue, {adresse}, adresse)
             Assert.Equal(4711, ergebnis.SearchResultItems.Single().GetValue("Kundennummer"))
             ' No scope, or a scope without documents, gives nothing
-            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.xml", AdressScope.None, Date.MinValue, Date.MinValue, Nothing, Nothing))
-            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.xml", AdressScope.AdressScope_Group, Date.MinValue, Date.MinValue, Nothing, Nothing))
+            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.ini", AdressScope.None, Date.MinValue, Date.MinValue, Nothing, Nothing))
+            Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Kunde.ini", AdressScope.AdressScope_Group, Date.MinValue, Date.MinValue, Nothing, Nothing))
         End Using
     End Sub
 

@@ -495,10 +495,10 @@ Public Class InxAddin
         End If
         Dim result As QueryResult
 
-        ' A saved search is read from "<CobraServerBenutzerPfad><caption>.xml". For example, a
-        ' search captioned "Offen" reads "...Offen.xml". This overload passes no scope and
+        ' A saved search is read from "<CobraServerBenutzerPfad><caption>.ini", as the wizards save
+        ' it. For example, a search captioned "Offen" reads "...Offen.ini". This overload passes no scope and
         ' DateTime.MinValue for both bounds, meaning no date range.
-        result = inxHelper.GetQuery(systemInfo.CobraServerBenutzerPfad + search.Caption + ".xml", Nothing, DateTime.MinValue, DateTime.MinValue, addresses, addressInfo)
+        result = inxHelper.GetQuery(systemInfo.CobraServerBenutzerPfad + search.Caption + ".ini", Nothing, DateTime.MinValue, DateTime.MinValue, addresses, addressInfo)
         Try
             Return result
         Catch ex As Exception
@@ -513,7 +513,7 @@ Public Class InxAddin
 
         ' Same search file as the overload without dates, but here the scope and the date range
         ' are passed on.
-        Dim result As QueryResult = inxHelper.GetQuery(systemInfo.CobraServerBenutzerPfad + search.Caption + ".xml", scope, from, [to], addresses, addressInfo)
+        Dim result As QueryResult = inxHelper.GetQuery(systemInfo.CobraServerBenutzerPfad + search.Caption + ".ini", scope, from, [to], addresses, addressInfo)
         Return result
     End Function
 
