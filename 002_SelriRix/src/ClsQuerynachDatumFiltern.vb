@@ -39,6 +39,7 @@ Public Class ClsQuerynachDatumFiltern
     ''' makes Integer.Parse throw.
     ''' </summary>
     Public Sub New(ByVal SpaltenTypenArr() As String)
+        _zalbefenSysInfo = New ZalbefenSysinfo
         Dim SpaltenArr() As String
         Dim FeldName As String
         Dim SpaltenTyp As Integer
@@ -149,7 +150,7 @@ Public Class ClsQuerynachDatumFiltern
 
         ' Both comparisons are strict, so rows dated exactly FromDate or ToDate are excluded.
         ' Datumsfeld must name an existing column.
-        filterstr = _datumsfeld & ">" & CStr(_fromDate) & " AND " & _datumsfeld & "<" & CStr(_toDate) & ""
+        filterstr = String.Format(Globalization.CultureInfo.InvariantCulture, "{0}>#{1:MM/dd/yyyy HH:mm:ss}# AND {0}<#{2:MM/dd/yyyy HH:mm:ss}#", _datumsfeld, _fromDate, _toDate)
         arrDataRows = _dokTable.Select(filterstr)
 
         Return arrDataRows

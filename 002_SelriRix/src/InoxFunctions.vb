@@ -20,7 +20,7 @@ Public Class InoxFunctions
     ''' <returns>Stringliste mit den Dokumentenklassen</returns>
     Public Shared Function DokKlassenAusQualifierLesen(QualifierString As String) As List(Of String)
 
-        Dim BlocktypID As Array, i As Integer
+        Dim BlocktypID As Array = QualifierString.Split(","c), i As Integer
         Dim x As Array
 
         Dim Liste As New List(Of String)
@@ -60,7 +60,7 @@ Public Class InoxFunctions
     ''' <param name="DokumentenKlasse">Bezeichnung der gewünschten Dokumentenklasse deren Schlagworte angefordert werden</param>
     ''' <param name="RueckgabeWert">Enthält so viele Werte ensprechend viele bei Aufruf füreinander notwendige Rückgabewerte</param>
     Public Shared Function QualifierZerlegen(QualifierString As String, DokumentenKlasse As String, RueckgabeWert As String)
-        Dim BlocktypID As Array, i As Integer
+        Dim BlocktypID As Array = QualifierString.Split(","c), i As Integer
         Dim Schlagworte As List(Of String)
         Dim x As Array
 
