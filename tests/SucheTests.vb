@@ -87,6 +87,40 @@ Public Class SucheTests
     End Sub
 
     <Fact>
+    Public Sub Suchen_im_Einstellungsfenster_anzeigen_und_loeschen()
+        Using archiv As New Archiv, ordner As New TestOrdner
+            Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
+            Dim ok As Boolean
+            Dim addin As InxAddin = Nothing
+            Dialoge.Bedienen(Sub() addin = host.AddinLaden(ok))
+            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
+            info.ReNewInfos()
+            ' Saved and mirrored into the host's settings as the wizard does it
+            Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
+            Dim konfiguration As New SearchItemConf(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
+            konfiguration.SeachItemsSpeichern(konfiguration.SearchInisInSearchItemsUmbauen(konfiguration.IniDateiListeLesen(info.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)))
+            Assert.Equal("Offen", host.Einstellungen.SearchItemCollection.SearchItems.Single().Caption)
+
+            Dialoge.Bedienen(Sub() addin.ShowConfigDialog(),
+                Sub(f)
+                    If Not TypeOf f Is MainConfig Then f.Close() : Return
+                    Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
+                    reiter.SelectedTab = reiter.TabPages("TabStatistiken")
+                    Dim liste = Dialoge.Element(Of ListBox)(f, "LstKonfigurierteStatistiken")
+                    Assert.Equal({"Offen"}, liste.Items.Cast(Of String)())
+                    liste.SelectedIndex = 0
+                    Assert.Contains("Offen", Dialoge.Element(Of TextBox)(f, "txtStatistikInfo").Text)
+                    Assert.Contains("Ablage", Dialoge.Element(Of TextBox)(f, "txtStatistikInfo").Text)
+                    ' Listing keeps the saved search intact
+                    Assert.Equal("Rechnung", New IniSearch(info.CobraServerBenutzerPfad & "Offen.ini", info.SystemLogfad).DOKUMENTKLASSE)
+                    Dialoge.Element(Of Button)(f, "btStatistikLoeschen").PerformClick()
+                    Assert.False(File.Exists(info.CobraServerBenutzerPfad & "Offen.ini"))
+                    f.Close()
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Treffer_versenden()
         Using ordner As New TestOrdner
             Dim datei As String = ordner.Datei("rechnung.txt")

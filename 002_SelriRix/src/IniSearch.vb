@@ -395,6 +395,8 @@ Public Class IniSearch
                     ' The skeleton holds only these keys. Berichtstyp, CobraDokTabelleReal,
                     ' CobraDokTabelleShow and LastChange appear once they are set. An empty
                     ' SucheAktiv reads False and an empty AdressScope reads 0.
+                    ' INXSUCHENAME marks the file as a search, so SearchItemConf writes it back unchanged.
+                    sw.WriteLine("INXSUCHENAME=")
                     sw.WriteLine("[" + IniEnum.SearchHeader.SearchItem.ToString() + "]")
                     sw.WriteLine(IniEnum.SearchKey.AdressScope.ToString() + "=")
                     sw.WriteLine(IniEnum.SearchKey.ArchivDb.ToString() + "=")
