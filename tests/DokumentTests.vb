@@ -83,8 +83,16 @@ Public Class DokumentTests
             Dim treffer = archiv.Worker().SearchDocumentExt("Ablage", "@Rechnung#Kundennummer#4711", "@Rechnung#Kennung", "ILIKE")
             Assert.Equal(kennung & vbCr, treffer.Single().Text)
 
+            ' An archive link from the clipboard is checked against the archive
+            Dim guidN As String = Guid.Parse(treffer(0).Properties.Split("#"c)(5)).ToString("N")
+            Clipboard.SetText("WEBLINK-PREFIX" & ChrW(247) & "Archiv=Ablage" & ChrW(247) & "UID=" & guidN)
+            Dim link As New FennevexWebLinkZerlegen
+            Assert.True(link.gueltigerLinkVorhanden)
+            Assert.Equal("", helper.GetDokPropertiesWebLink(link.GetArchiveName, link.GetDokumentUID))
+            Assert.Null(helper.GetDokPropertiesWebLink("Ablage", Guid.NewGuid().ToString("N")))
+
             ' Open by each kind of identifier
-            For Each art As String In {kennung, "1|" & treffer(0).ID & "|Ablage", "3|" & Guid.Parse(treffer(0).Properties.Split("#"c)(5)).ToString("N") & "|Ablage"}
+            For Each art As String In {kennung, "1|" & treffer(0).ID & "|Ablage", "3|" & guidN & "|Ablage"}
                 Dim pfad As String = helper.GetDokumentFromArchiv(art)
                 Assert.Equal("Inhalt des Briefs", File.ReadAllText(pfad))
             Next

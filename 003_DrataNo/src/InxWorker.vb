@@ -157,8 +157,15 @@ Namespace DrataNo
             Return GetDocumentPropertyClassBuilder(Saetze(Anfrage(Function(s) _Dienst.GetDocumentProperties(_Auth, s, Archiv, CStr(DokumentId))))(0).ToList())
         End Function
 
+        ''' <summary>
+        ''' The document's ID, Nothing when the archive holds no document with this GUID
+        ''' </summary>
         Public Function GetIdFromGuid(Archiv As String, DokGuid As String) As String
-            Return Werte(Anfrage(Function(s) _Dienst.GetID(_Auth, s, Archiv, DokGuid)))(0)
+            Try
+                Return Werte(Anfrage(Function(s) _Dienst.GetID(_Auth, s, Archiv, DokGuid)))(0)
+            Catch ex As InvalidOperationException
+                Return Nothing
+            End Try
         End Function
 
         ''' <summary>
