@@ -77,13 +77,21 @@ Public Class Host
     End Function
 
     ''' <summary>
+    ''' The add-in's system facts of the current user, read as Initialize reads them
+    ''' </summary>
+    Public Function Systeminfo() As ZalbefenSysinfo
+        Dim info As New ZalbefenSysinfo With {.UserShortname = Benutzerkuerzel, .CobraDatabaseName = Schema.UnitOfWork.DatabaseName}
+        info.ReNewInfos()
+        Return info
+    End Function
+
+    ''' <summary>
     ''' Stores a file in the configured document field as AddDocument does behind the licence gate,
     ''' with the source chosen in the add-in's chooser and the address's customer number, and
     ''' fetches it again from the archive; returns the fetched file's path (Nothing when cancelled)
     ''' </summary>
     Public Function DokumentAblegenUndHolen(Datei As String) As String
-        Dim info As New ZalbefenSysinfo With {.UserShortname = Benutzerkuerzel, .CobraDatabaseName = Schema.UnitOfWork.DatabaseName}
-        info.ReNewInfos()
+        Dim info As ZalbefenSysinfo = Systeminfo()
         Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
         Dim quelle As New frmInoxScanOrFile
         quelle.ShowDialog()

@@ -8,8 +8,7 @@ Public Class DokumentTests
 
     Private Shared Function Umgebung(archiv As Archiv, ordner As TestOrdner, ByRef host As Beispiel.Host) As ZalbefenSysinfo
         host = New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
-        Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
-        info.ReNewInfos()
+        Dim info As ZalbefenSysinfo = host.Systeminfo()
         Return info
     End Function
 

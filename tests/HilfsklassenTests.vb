@@ -47,8 +47,7 @@ Public Class HilfsklassenTests
             Assert.Equal("", CobraTabellenLesen.CobraFeldLocicalNameHolen("Adressen", "Unbekannt"))
 
             Dim addin As New InxAddin With {.Settings = host.Einstellungen}
-            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
-            info.ReNewInfos()
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
             Dim funktionen As New cobraFunctions(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
             Assert.Equal({"Adressen.Dokument", "Adressen.Dokument"}, funktionen.KeyWordslesen("FullCaption"))
             Assert.Equal({"Kundennummer", "Belegdatum"}, funktionen.KeyWordslesen("Name"))

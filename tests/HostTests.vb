@@ -56,8 +56,7 @@ Public Class HostTests
             Assert.DoesNotContain("geheim", File.ReadAllText(benutzerdatei))
             Assert.Equal("geheim", New IniUser(benutzerdatei, ordner.Datei("Logging")).GetinxPasswort(Beispiel.Host.Benutzerkuerzel, IniEnum.eGetSetMode.GetMode))
             ' A wrong password is refused by the server
-            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
-            info.ReNewInfos()
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
             Dim kontrolle As New Userkontrolle(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
             Assert.True(kontrolle.UserAnmeldungPruefen())
             kontrolle.InxPasswort = "falsch"
@@ -72,8 +71,7 @@ Public Class HostTests
             Dim addin As New InxAddin()
             addin.Settings = host.Einstellungen
             addin.cobraContext = host.Kontext
-            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
-            info.ReNewInfos()
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
 
             host.Einstellungen.ProviderSettings = "[WEBSERVER]" & vbCrLf & "WebServerName=1"
             Assert.True(info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read))

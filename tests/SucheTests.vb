@@ -33,8 +33,7 @@ Public Class SucheTests
     Public Sub Freie_Suche_nach_Filter_und_Zeitraum()
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
-            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
-            info.ReNewInfos()
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
             Ablegen(archiv, "4711", New Date(2020, 5, 17), "a")
             Ablegen(archiv, "4712", New Date(2021, 5, 17), "b")
             Ablegen(archiv, "5000", New Date(2020, 6, 1), "c")
@@ -62,8 +61,7 @@ Public Class SucheTests
     Public Sub Cobra_Suche_findet_die_Dokumente_der_Adressen()
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
-            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
-            info.ReNewInfos()
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
             Dim einstellungen As New IniSettings(info.IniInxSettings, info.SystemLogfad)
             einstellungen.GetSetDokfeld("ADRESSEN\DOKUMENT", IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.SetMode, "Rechnung")
             einstellungen.GetSetDokfeld("ADRESSEN\DOKUMENT", IniEnum.DocKey.IDENTIFIERFELD, IniEnum.eGetSetMode.SetMode, "Kennung")
@@ -93,8 +91,7 @@ Public Class SucheTests
             Dim ok As Boolean
             Dim addin As InxAddin = Nothing
             Dialoge.Bedienen(Sub() addin = host.AddinLaden(ok))
-            Dim info As New ZalbefenSysinfo With {.UserShortname = Beispiel.Host.Benutzerkuerzel, .CobraDatabaseName = "Beispiel"}
-            info.ReNewInfos()
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
             ' Saved and mirrored into the host's settings as the wizard does it
             Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
             Dim konfiguration As New SearchItemConf(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
