@@ -98,6 +98,17 @@ Public Class HilfsklassenTests
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is frmFortschritt AndAlso f.Visible)
         fortschritt.FormClose()
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is frmFortschritt)
+
+        ' A query shows the progress window
+        Using ordner As New TestOrdner
+            Dim host As New Beispiel.Host(ordner.Pfad, "1", "archivar", "geheim")
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
+            Dim worker As New ClsQueryWorker(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
+            worker.StartQuery(IniEnum.AwlInoxSearch.FreieEingabe, ClsQueryWorker.QueryTypEnum.QueryOhneDatum)
+            Dim fenster As Form = Application.OpenForms.Cast(Of Form)().Single(Function(f) TypeOf f Is frmFortschritt)
+            Assert.True(fenster.Visible)
+            fenster.Close()
+        End Using
     End Sub
 
 End Class
