@@ -41,6 +41,13 @@ Public Class Dialoge
     End Function
 
     ''' <summary>
+    ''' All controls of a window
+    ''' </summary>
+    Public Shared Function Alle(Fenster As Control) As IEnumerable(Of Control)
+        Return Fenster.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Alle(c)))
+    End Function
+
+    ''' <summary>
     ''' A control of a window by its name
     ''' </summary>
     Public Shared Function Element(Of T As Control)(Fenster As Control, Name As String) As T

@@ -50,7 +50,19 @@ Public Class SucheTests
             Assert.Equal(4711, treffer.GetValue("Kundennummer"))
             Assert.Equal(New Date(2020, 5, 17), treffer.GetValue("Datum"))
             Assert.StartsWith("1|", treffer.Identifier)
-            Assert.Equal("Rechnung 4711", File.ReadAllText(helper.GetDokumentFromArchiv(treffer.Identifier)))
+            Dim pfad As String = helper.GetDokumentFromArchiv(treffer.Identifier)
+            Assert.Equal("Rechnung 4711", File.ReadAllText(pfad))
+
+            ' Save as, as ExecuteMenuItem does it: the dialog for the document's extension, then the copy
+            Dim ziel As String = Nothing
+            Dialoge.Bedienen(Sub() ziel = helper.DateiSpeichernDialog(Path.GetFileName(pfad), Path.GetExtension(pfad).TrimStart("."c)),
+                Sub(f)
+                    Dialoge.Alle(f).OfType(Of ComboBox)().Single(Function(c) c.Text = "4711.txt").Text = ordner.Datei("kopie.txt")
+                    Dialoge.Alle(f).OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
+                End Sub)
+            Assert.Equal(ordner.Datei("kopie.txt"), ziel)
+            File.Copy(pfad, ziel, True)
+            Assert.Equal("Rechnung 4711", File.ReadAllText(ordner.Datei("kopie.txt")))
 
             ' Without hits the search gives nothing
             Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, New Date(2022, 1, 1), New Date(2022, 12, 31), Nothing, Nothing))
