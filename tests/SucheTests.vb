@@ -130,6 +130,64 @@ Public Class SucheTests
     End Sub
 
     <Fact>
+    Public Sub Neue_freie_Suche_im_Assistenten()
+        Using archiv As New Archiv, ordner As New TestOrdner
+            Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
+            Dim ok As Boolean
+            Dim addin As InxAddin = Nothing
+            Dialoge.Bedienen(Sub() addin = host.AddinLaden(ok))
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
+            Ablegen(archiv, "4711", New Date(2020, 5, 17), "a")
+            Ablegen(archiv, "5000", New Date(2020, 5, 17), "b")
+            Dialoge.Bedienen(Sub() addin.ShowConfigDialog(),
+                Sub(f)
+                    If Not TypeOf f Is MainConfig Then f.Close() : Return
+                    Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
+                    reiter.SelectedTab = reiter.TabPages("TabStatistiken")
+                    Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btStatitikNeu").PerformClick(),
+                        Sub(w)
+                            If TypeOf w Is FrmWizStatistikOpener Then
+                                Dialoge.Element(Of RadioButton)(w, "RbFreieDokumentSuche").Checked = True
+                                Dialoge.Element(Of Button)(w, "btSpeichern").PerformClick()
+                            ElseIf TypeOf w Is FrmWizBerichtFreieWahl Then
+                                Dim weiter = Dialoge.Element(Of Button)(w, "btnWeiter")
+                                weiter.PerformClick()
+                                Dialoge.Element(Of TextBox)(w, "txtBezeichnung").Text = "Offen"
+                                Dialoge.Element(Of ComboBox)(w, "cmbArchiveDb").SelectedItem = "Ablage"
+                                weiter.PerformClick()
+                                Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").SelectedItem = "Rechnung"
+                                Dim alle = Dialoge.Element(Of ListBox)(w, "lstAlleSchlagwoerter")
+                                For Each feld As String In {"Kundennummer", "Datum"}
+                                    alle.SelectedItem = feld
+                                    Dialoge.Element(Of Button)(w, "btLinksRechts").PerformClick()
+                                Next
+                                Dialoge.Element(Of ListBox)(w, "lstgewaehlteSchlagwoerter").SelectedIndex = 0
+                                weiter.PerformClick()
+                                Dim typen = Dialoge.Element(Of DataGridView)(w, "DgvSpaltenTyp")
+                                typen.Rows(0).Cells(1).Value = "Zahl"
+                                typen.Rows(1).Cells(1).Value = "Datum"
+                                weiter.PerformClick()
+                                Dialoge.Element(Of ListBox)(w, "LstBoxSchlagwoerter").SelectedItem = "Kundennummer"
+                                Dialoge.Element(Of TextBox)(w, "txtFilter").Text = "47"
+                                Dialoge.Element(Of Button)(w, "btFilterwertspeichern").PerformClick()
+                                weiter.PerformClick()
+                                Dialoge.Element(Of Button)(w, "btnFertig").PerformClick()
+                            Else
+                                w.Close()
+                            End If
+                        End Sub)
+                    Assert.Equal({"Offen"}, Dialoge.Element(Of ListBox)(f, "LstKonfigurierteStatistiken").Items.Cast(Of String)())
+                    f.Close()
+                End Sub)
+
+            ' Query runs the saved search: it finds the document whose customer number starts with 47
+            Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
+            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, Date.MinValue, Date.MinValue, Nothing, Nothing)
+            Assert.Equal(4711, ergebnis.SearchResultItems.Single().GetValue("Kundennummer"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Treffer_versenden()
         Using ordner As New TestOrdner
             Dim datei As String = ordner.Datei("rechnung.txt")
