@@ -22,6 +22,7 @@ Public Class Host
     Public ReadOnly Kontext As New CobraInfo With {.Shortname = Benutzerkuerzel, .Longname = "Anna Beispiel", .cobraVersion = APApplicationType.Moin20}
     Public ReadOnly Adressen As New TableInfo With {.LogicalName = "ADRESSEN", .DisplayName = "Adressen"}
     Public ReadOnly Dokumentfeld As FieldInfo
+    Public ReadOnly Adresse As New Address
     Public ReadOnly Datenpfad As String
 
     ''' <summary>
@@ -51,6 +52,8 @@ Public Class Host
         Suchdienst.Settings = Einstellungen
         Container.Register(Of IDatabaseSchema)(Schema)
         Container.Register(Of IDmsSearchService)(Suchdienst)
+        Adresse.Werte("Kundennummer") = "4711"
+        Suchdienst.Adressen(AdressScope.AdressScope_Address) = New List(Of Address) From {Adresse}
         APModules.Sicherheit.Users.Clear()
         APModules.Sicherheit.Users.Add(New APUser With {.ShortName = Benutzerkuerzel, .LongName = "Anna Beispiel"})
         APModules.Sicherheit.Users.Add(New APUser With {.ShortName = "XYZ", .LongName = "Xaver Zett"})
@@ -100,7 +103,20 @@ Public Class Host
         Dim kennung As String = "0" & info.ZalbefenSeparator & Guid.NewGuid().ToString() & info.ZalbefenSeparator & feld
         Dim kundennummer As New DmsKeyword With {.KeywordDef = Einstellungen.DocumentFieldInfos(0).DmsKeywordDefs(0), .KeywordName = "Kundennummer", .KeywordValue = "4711"}
         If Not helper.AddDokumentBinary(Datei, feld, kennung, quelle.AddDokumentQuelle, {kundennummer}) Then Return Nothing
+        ' The host keeps the new document in the address's document field
+        Adresse.Dokumente.Add(New DocumentSearchDescriptor With {.DocumentField = Dokumentfeld, .Identifier = kennung})
         Return helper.GetDokumentFromArchiv(kennung)
+    End Function
+
+    ''' <summary>
+    ''' Runs a saved search for the address as Query does behind the licence gate; one line a hit
+    ''' </summary>
+    Public Function SucheAusfuehren(Suche As String) As List(Of String)
+        Dim info As ZalbefenSysinfo = Systeminfo()
+        Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
+        Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & Suche & ".ini", AdressScope.AdressScope_Address, Date.MinValue, Date.MinValue, {Adresse}, Adresse)
+        If ergebnis Is Nothing Then Return New List(Of String)
+        Return ergebnis.SearchResultItems.Select(Function(t) String.Join(" | ", ergebnis.ResultColumnNames.Select(Function(c) c & "=" & CStr(t.GetValue(c))))).ToList()
     End Function
 
 End Class

@@ -120,8 +120,15 @@ Public Class SucheTests
                     liste.SelectedIndex = 0
                     Assert.Contains("Offen", Dialoge.Element(Of TextBox)(f, "txtStatistikInfo").Text)
                     Assert.Contains("Ablage", Dialoge.Element(Of TextBox)(f, "txtStatistikInfo").Text)
-                    ' Listing keeps the saved search intact
+                    ' Listing keeps the saved search intact; edit opens the wizard with it
                     Assert.Equal("Rechnung", New IniSearch(info.CobraServerBenutzerPfad & "Offen.ini", info.SystemLogfad).DOKUMENTKLASSE)
+                    Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btStatitikBearbeiten").PerformClick(),
+                        Sub(w)
+                            Assert.Equal("Offen", Dialoge.Element(Of TextBox)(w, "txtBezeichnung").Text)
+                            Assert.Equal("Rechnung", Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").Text)
+                            w.Close()
+                        End Sub)
+                    liste.SelectedIndex = 0
                     Dialoge.Element(Of Button)(f, "btStatistikLoeschen").PerformClick()
                     Assert.False(File.Exists(info.CobraServerBenutzerPfad & "Offen.ini"))
                     f.Close()
