@@ -41,6 +41,17 @@ Public Class Dialoge
     End Function
 
     ''' <summary>
+    ''' Loads the add-in as the host does and opens its settings window, which goes to Bediener; the
+    ''' other windows are closed
+    ''' </summary>
+    Public Shared Function Einstellungsfenster(Host As Beispiel.Host, Bediener As Action(Of Form)) As List(Of String)
+        Dim ok As Boolean
+        Dim addin As SelriRix.InxAddin = Nothing
+        Bedienen(Sub() addin = Host.AddinLaden(ok))
+        Return Bedienen(Sub() addin.ShowConfigDialog(), Sub(f) If TypeOf f Is SelriRix.MainConfig Then Bediener(f) Else f.Close())
+    End Function
+
+    ''' <summary>
     ''' All controls of a window
     ''' </summary>
     Public Shared Function Alle(Fenster As Control) As IEnumerable(Of Control)

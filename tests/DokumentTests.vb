@@ -17,12 +17,8 @@ Public Class DokumentTests
     ''' mapped to the archive's Kundennummer
     ''' </summary>
     Private Shared Sub FeldKonfigurieren(host As Beispiel.Host)
-        Dim ok As Boolean
-        Dim addin As InxAddin = Nothing
-        Dialoge.Bedienen(Sub() addin = host.AddinLaden(ok))
-        Dialoge.Bedienen(Sub() addin.ShowConfigDialog(),
+        Dialoge.Einstellungsfenster(host,
             Sub(f)
-                If Not TypeOf f Is MainConfig Then f.Close() : Return
                 Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
                 reiter.SelectedTab = reiter.TabPages("TabDokfelder")
                 Dim felder = Dialoge.Element(Of ListBox)(f, "lstBoxCobraTabellen")

@@ -94,41 +94,34 @@ Public Class HostTests
     Public Sub Einstellungsfenster_und_Benutzer_speichern()
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
-            Dim ok As Boolean
-            Dim addin As InxAddin = Nothing
-            Dialoge.Bedienen(Sub() addin = host.AddinLaden(ok))
             Dim benutzerdatei As New IniUser(host.Datenpfad & "System\cinox_users.csv", ordner.Datei("Logging"))
-            Dim fenster = Dialoge.Bedienen(Sub() addin.ShowConfigDialog(),
+            Dim fenster = Dialoge.Einstellungsfenster(host,
                 Sub(f)
-                    If TypeOf f Is MainConfig Then
-                        Assert.Equal(5, Dialoge.Element(Of TabControl)(f, "TabControl1").TabPages.Count)
-                        Assert.Equal("", Dialoge.Element(Of Label)(f, "lblVelbenorName").Text)
-                        Assert.Equal("Versionsnummer aus der Lizenz", Dialoge.Element(Of Label)(f, "lblProvider").Text)
-                        Assert.Equal("Version: ArchivServer 1.0", Dialoge.Element(Of Label)(f, "lblVelbenorVersions").Text)
+                    Assert.Equal(5, Dialoge.Element(Of TabControl)(f, "TabControl1").TabPages.Count)
+                    Assert.Equal("", Dialoge.Element(Of Label)(f, "lblVelbenorName").Text)
+                    Assert.Equal("Versionsnummer aus der Lizenz", Dialoge.Element(Of Label)(f, "lblProvider").Text)
+                    Assert.Equal("Version: ArchivServer 1.0", Dialoge.Element(Of Label)(f, "lblVelbenorVersions").Text)
 
-                        ' Users tab: the host's users; picking one shows its stored login
-                        Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
-                        reiter.SelectedTab = reiter.TabPages("TabUser")
-                        Dim liste = Dialoge.Element(Of ListBox)(f, "LstBoxcobraUser")
-                        Assert.Equal(2, liste.Items.Count)
-                        liste.SelectedIndex = liste.Items.Cast(Of String)().ToList().FindIndex(Function(i) i.EndsWith("ABC"))
-                        Assert.Equal("archivar", Dialoge.Element(Of TextBox)(f, "txtInxUser").Text)
+                    ' Users tab: the host's users; picking one shows its stored login
+                    Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
+                    reiter.SelectedTab = reiter.TabPages("TabUser")
+                    Dim liste = Dialoge.Element(Of ListBox)(f, "LstBoxcobraUser")
+                    Assert.Equal(2, liste.Items.Count)
+                    liste.SelectedIndex = liste.Items.Cast(Of String)().ToList().FindIndex(Function(i) i.EndsWith("ABC"))
+                    Assert.Equal("archivar", Dialoge.Element(Of TextBox)(f, "txtInxUser").Text)
 
-                        ' XYZ: a refused login is not stored, an accepted one is
-                        liste.SelectedIndex = liste.Items.Cast(Of String)().ToList().FindIndex(Function(i) i.EndsWith("XYZ"))
-                        Dialoge.Element(Of TextBox)(f, "txtInxUser").Text = "leser"
-                        Dialoge.Element(Of TextBox)(f, "txtInxPasswort").Text = "falsch"
-                        Dim meldung = Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btBenutzerspeichern").PerformClick())
-                        Assert.Equal({"Velbenor Zugangsdaten"}, meldung)
-                        Assert.Equal("", benutzerdatei.GetVelbenorUser("XYZ", IniEnum.eGetSetMode.GetMode))
-                        Dialoge.Element(Of TextBox)(f, "txtInxPasswort").Text = "lesen"
-                        Dialoge.Element(Of Button)(f, "btBenutzerspeichern").PerformClick()
-                        Assert.Equal("leser", benutzerdatei.GetVelbenorUser("XYZ", IniEnum.eGetSetMode.GetMode))
-                        Assert.Equal("lesen", benutzerdatei.GetinxPasswort("XYZ", IniEnum.eGetSetMode.GetMode))
-                        Dialoge.Element(Of Button)(f, "btSchliessen").PerformClick()
-                    Else
-                        f.Close()
-                    End If
+                    ' XYZ: a refused login is not stored, an accepted one is
+                    liste.SelectedIndex = liste.Items.Cast(Of String)().ToList().FindIndex(Function(i) i.EndsWith("XYZ"))
+                    Dialoge.Element(Of TextBox)(f, "txtInxUser").Text = "leser"
+                    Dialoge.Element(Of TextBox)(f, "txtInxPasswort").Text = "falsch"
+                    Dim meldung = Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btBenutzerspeichern").PerformClick())
+                    Assert.Equal({"Velbenor Zugangsdaten"}, meldung)
+                    Assert.Equal("", benutzerdatei.GetVelbenorUser("XYZ", IniEnum.eGetSetMode.GetMode))
+                    Dialoge.Element(Of TextBox)(f, "txtInxPasswort").Text = "lesen"
+                    Dialoge.Element(Of Button)(f, "btBenutzerspeichern").PerformClick()
+                    Assert.Equal("leser", benutzerdatei.GetVelbenorUser("XYZ", IniEnum.eGetSetMode.GetMode))
+                    Assert.Equal("lesen", benutzerdatei.GetinxPasswort("XYZ", IniEnum.eGetSetMode.GetMode))
+                    Dialoge.Element(Of Button)(f, "btSchliessen").PerformClick()
                 End Sub)
             Assert.Equal("Lizenzsystem", fenster(0))
             Assert.StartsWith("VelbenorProvider", fenster(1))

@@ -100,9 +100,7 @@ Public Class SucheTests
     Public Sub Suchen_im_Einstellungsfenster_anzeigen_und_loeschen()
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
-            Dim ok As Boolean
-            Dim addin As InxAddin = Nothing
-            Dialoge.Bedienen(Sub() addin = host.AddinLaden(ok))
+            Dim addin As New InxAddin With {.Settings = host.Einstellungen}
             Dim info As ZalbefenSysinfo = host.Systeminfo()
             ' Saved and mirrored into the host's settings as the wizard does it
             Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
@@ -110,9 +108,8 @@ Public Class SucheTests
             konfiguration.SeachItemsSpeichern(konfiguration.SearchInisInSearchItemsUmbauen(konfiguration.IniDateiListeLesen(info.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)))
             Assert.Equal("Offen", host.Einstellungen.SearchItemCollection.SearchItems.Single().Caption)
 
-            Dialoge.Bedienen(Sub() addin.ShowConfigDialog(),
+            Dialoge.Einstellungsfenster(host,
                 Sub(f)
-                    If Not TypeOf f Is MainConfig Then f.Close() : Return
                     Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
                     reiter.SelectedTab = reiter.TabPages("TabStatistiken")
                     Dim liste = Dialoge.Element(Of ListBox)(f, "LstKonfigurierteStatistiken")
@@ -140,15 +137,11 @@ Public Class SucheTests
     Public Sub Neue_freie_Suche_im_Assistenten()
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
-            Dim ok As Boolean
-            Dim addin As InxAddin = Nothing
-            Dialoge.Bedienen(Sub() addin = host.AddinLaden(ok))
             Dim info As ZalbefenSysinfo = host.Systeminfo()
             Ablegen(archiv, "4711", New Date(2020, 5, 17), "a")
             Ablegen(archiv, "5000", New Date(2020, 5, 17), "b")
-            Dialoge.Bedienen(Sub() addin.ShowConfigDialog(),
+            Dialoge.Einstellungsfenster(host,
                 Sub(f)
-                    If Not TypeOf f Is MainConfig Then f.Close() : Return
                     Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
                     reiter.SelectedTab = reiter.TabPages("TabStatistiken")
                     Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btStatitikNeu").PerformClick(),
