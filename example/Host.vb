@@ -98,6 +98,8 @@ Public Class Host
         Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
         Dim quelle As New frmInoxScanOrFile
         quelle.ShowDialog()
+        ' AddDocument's steps in its order: the settings ini is made anew from the host's text first
+        info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read)
         If quelle.AddDokumentQuelle = IniEnum.DokumentenQuellen.DokumentZuordnungAbgebrochen Then Return Nothing
         Dim feld As String = Adressen.LogicalName & "\" & Dokumentfeld.LogicalName
         Dim kennung As String = "0" & info.ZalbefenSeparator & Guid.NewGuid().ToString() & info.ZalbefenSeparator & feld

@@ -55,6 +55,8 @@ Public Class DokumentTests
             Dim host As Beispiel.Host = Nothing
             Dim info As ZalbefenSysinfo = Umgebung(archiv, ordner, host)
             FeldKonfigurieren(host)
+            ' AddDocument's first step: the settings ini is made anew from the host's text
+            info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read)
             Dim ini As New IniSettings(info.IniInxSettings, info.SystemLogfad)
             Assert.Equal("Ablage", ini.GetSetDokfeld("ADRESSEN\DOKUMENT", IniEnum.DocKey.ARCHIVDB, IniEnum.eGetSetMode.GetMode))
 

@@ -73,15 +73,15 @@ Public Class HostTests
             addin.cobraContext = host.Kontext
             Dim info As ZalbefenSysinfo = host.Systeminfo()
 
-            host.Einstellungen.ProviderSettings = "[WEBSERVER]" & vbCrLf & "WebServerName=1"
+            host.Einstellungen.ProviderSettings = "[CONFIG]" & vbCrLf & "USERCHANGED=1"
             Assert.True(info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read))
-            Assert.Equal("1", tools.tool.INI_Read("WEBSERVER", "WebServerName", "", info.IniInxSettings))
+            Assert.Equal("1", tools.tool.INI_Read("CONFIG", "USERCHANGED", "", info.IniInxSettings))
 
-            tools.tool.INI_Write("WEBSERVER", "WebServerName", "2", info.IniInxSettings)
+            tools.tool.INI_Write("CONFIG", "USERCHANGED", "2", info.IniInxSettings)
             Assert.True(info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.write))
-            Assert.Contains("WebServerName=2", host.Einstellungen.ProviderSettings)
+            Assert.Contains("USERCHANGED=2", host.Einstellungen.ProviderSettings)
 
-            ' Settings without WebServerName remove the file; without the file, write keeps the settings
+            ' Settings without the CONFIG name remove the file; without the file, write keeps the settings
             host.Einstellungen.ProviderSettings = "[Common]"
             Assert.False(info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read))
             Assert.False(File.Exists(info.IniInxSettings))

@@ -307,14 +307,15 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
             If ReadWrite = SelriRix.IniEnum.ConfigReadWrite.read Then
                 Dim ProviderSettingsString As String = Configuration2.FileHelpers.DmsSettings.ProviderSettings
                 ' The file is deleted first because OpenOrCreate does not truncate, and an older,
-                ' longer file would otherwise keep a stale tail. If the stored settings lack
-                ' WebServerName, the file stays deleted and False is returned.
+                ' longer file would otherwise keep a stale tail. If the stored settings lack the
+                ' CONFIG name that the add-in's settings ini carries, the file stays deleted and False
+                ' is returned.
                 If (System.IO.File.Exists(Me.IniInxSettings)) Then
                     System.IO.File.Delete(Me.IniInxSettings)
                 End If
 
                 If ProviderSettingsString IsNot Nothing Then
-                    If ProviderSettingsString.Contains("WebServerName") Then
+                    If ProviderSettingsString.Contains(IniEnum.SettingsKey.CONFIG.ToString) Then
                         returnValue = True
 
                         SettingsFileStream = New IO.FileStream(Me.IniInxSettings, IO.FileMode.OpenOrCreate,
