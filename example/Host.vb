@@ -22,6 +22,7 @@ Public Class Host
     Public ReadOnly Kontext As New CobraInfo With {.Shortname = Benutzerkuerzel, .Longname = "Anna Beispiel", .cobraVersion = APApplicationType.Moin20}
     Public ReadOnly Adressen As New TableInfo With {.LogicalName = "ADRESSEN", .DisplayName = "Adressen"}
     Public ReadOnly Dokumentfeld As FieldInfo
+    Public ReadOnly Belegdatum As FieldInfo
     Public ReadOnly Adresse As New Address
     Public ReadOnly Datenpfad As String
 
@@ -44,10 +45,11 @@ Public Class Host
         Adressen.AddField(1, "FIRMA", "Firma")
         Adressen.AddField(2, "KUNDENNR", "Kundennummer")
         Dokumentfeld = Adressen.AddField(3, "DOKUMENT", "Dokument")
-        Adressen.AddField(4, "BELEGDATUM", "Belegdatum")
+        Belegdatum = Adressen.AddField(4, "BELEGDATUM", "Belegdatum")
         Dim feld As New DocumentFieldInfo With {.Field = Dokumentfeld}
         feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = "Kundennummer", .DmsKeywordType = DmsKeywordType.DocumentField, .DocumentFieldInfo = Dokumentfeld})
-        feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = "Belegdatum", .DmsKeywordType = DmsKeywordType.Date, .DocumentFieldInfo = Dokumentfeld})
+        ' A date keyword reads Table.Field, as the add-in's wizard splits it
+        feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = Adressen.DisplayName & "." & Belegdatum.DisplayName, .DmsKeywordType = DmsKeywordType.Date, .DocumentFieldInfo = Dokumentfeld})
         Einstellungen.DocumentFieldInfos.Add(feld)
         Suchdienst.Settings = Einstellungen
         Container.Register(Of IDatabaseSchema)(Schema)
@@ -89,9 +91,10 @@ Public Class Host
     End Function
 
     ''' <summary>
-    ''' Stores a file in the configured document field as AddDocument does behind the licence gate,
-    ''' with the source chosen in the add-in's chooser and the address's customer number, and
-    ''' fetches it again from the archive; returns the fetched file's path (Nothing when cancelled)
+    ''' Stores a document in the configured document field as AddDocument does behind the licence
+    ''' gate, from the source chosen in the add-in's chooser (a file, a scan or an archive link), with
+    ''' the address's customer number and today's date, and fetches it again from the archive;
+    ''' returns the fetched file's path (Nothing when cancelled or not stored)
     ''' </summary>
     Public Function DokumentAblegenUndHolen(Datei As String) As String
         Dim info As ZalbefenSysinfo = Systeminfo()
@@ -100,23 +103,39 @@ Public Class Host
         quelle.ShowDialog()
         ' AddDocument's steps in its order: the settings ini is made anew from the host's text first
         info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read)
-        If quelle.AddDokumentQuelle = IniEnum.DokumentenQuellen.DokumentZuordnungAbgebrochen Then Return Nothing
         Dim feld As String = Adressen.LogicalName & "\" & Dokumentfeld.LogicalName
         Dim kennung As String = "0" & info.ZalbefenSeparator & Guid.NewGuid().ToString() & info.ZalbefenSeparator & feld
-        Dim kundennummer As New DmsKeyword With {.KeywordDef = Einstellungen.DocumentFieldInfos(0).DmsKeywordDefs(0), .KeywordName = "Kundennummer", .KeywordValue = "4711"}
-        If Not helper.AddDokumentBinary(Datei, feld, kennung, quelle.AddDokumentQuelle, {kundennummer}) Then Return Nothing
+        If quelle.AddDokumentQuelle = IniEnum.DokumentenQuellen.DokumentZuordnungAbgebrochen Then Return Nothing
+        If quelle.AddDokumentQuelle = IniEnum.DokumentenQuellen.gescanntesDokument Then
+            Dim win As New Scan(info)
+            win.ShowDialog()
+            Datei = win.PdfDatei
+            If Not File.Exists(Datei) Then Return Nothing
+        End If
+        Dim schlagworte As DmsKeywordDef() = Einstellungen.DocumentFieldInfos(0).DmsKeywordDefs.ToArray()
+        Dim kundennummer As New DmsKeyword With {.KeywordDef = schlagworte(0), .KeywordName = "Kundennummer", .KeywordValue = "4711"}
+        ' The host names a date keyword by the logical names of its field, TABLE#FIELD
+        Dim datum As New DmsKeyword With {.KeywordDef = schlagworte(1), .KeywordName = Adressen.LogicalName & "#" & Belegdatum.LogicalName, .KeywordValue = Date.Today.ToShortDateString()}
+        If quelle.AddDokumentQuelle = IniEnum.DokumentenQuellen.VorhandeneDateiausArchivLink Then
+            Dim link As New FennevexWebLinkZerlegen
+            If Not link.gueltigerLinkVorhanden OrElse helper.GetDokPropertiesWebLink(link.GetArchiveName, link.GetDokumentUID) Is Nothing Then Return Nothing
+            kennung = "3" & info.ZalbefenSeparator & link.GetDokumentUID & info.ZalbefenSeparator & link.GetArchiveName
+        ElseIf Not helper.AddDokumentBinary(Datei, feld, kennung, quelle.AddDokumentQuelle, {kundennummer, datum}) Then
+            Return Nothing
+        End If
         ' The host keeps the new document in the address's document field
         Adresse.Dokumente.Add(New DocumentSearchDescriptor With {.DocumentField = Dokumentfeld, .Identifier = kennung})
         Return helper.GetDokumentFromArchiv(kennung)
     End Function
 
     ''' <summary>
-    ''' Runs a saved search for the address as Query does behind the licence gate; one line a hit
+    ''' Runs a saved search for the address as Query does behind the licence gate, with the date range
+    ''' from yesterday to tomorrow (a search with a date field finds today's documents); one line a hit
     ''' </summary>
     Public Function SucheAusfuehren(Suche As String) As List(Of String)
         Dim info As ZalbefenSysinfo = Systeminfo()
         Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
-        Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & Suche & ".ini", AdressScope.AdressScope_Address, Date.MinValue, Date.MinValue, {Adresse}, Adresse)
+        Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & Suche & ".ini", AdressScope.AdressScope_Address, Date.Today.AddDays(-1), Date.Today.AddDays(1), {Adresse}, Adresse)
         If ergebnis Is Nothing Then Return New List(Of String)
         Return ergebnis.SearchResultItems.Select(Function(t) String.Join(" | ", ergebnis.ResultColumnNames.Select(Function(c) c & "=" & CStr(t.GetValue(c))))).ToList()
     End Function

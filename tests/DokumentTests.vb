@@ -13,8 +13,8 @@ Public Class DokumentTests
     End Function
 
     ''' <summary>
-    ''' The wizard from the settings window: archive, class, identifier, the host's keyword Kundennummer
-    ''' mapped to the archive's Kundennummer
+    ''' The wizard from the settings window: archive, class, identifier, the host's keywords Kundennummer
+    ''' and Adressen.Belegdatum mapped to the archive's Kundennummer and Datum
     ''' </summary>
     Private Shared Sub FeldKonfigurieren(host As Beispiel.Host)
         Dialoge.Einstellungsfenster(host,
@@ -38,6 +38,7 @@ Public Class DokumentTests
                         Dim raster = Dialoge.Element(Of DataGridView)(w, "GridViewSchlagwoerter")
                         Assert.Equal({"Kundennummer", "Datum", "Betrag"}, raster.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
                         raster.Rows(0).Cells(1).Value = "KW~.DokumentFeld.Kundennummer"
+                        raster.Rows(1).Cells(1).Value = "Adressen.Belegdatum"
                         Dialoge.Element(Of Button)(w, "btnFertig").PerformClick()
                     End Sub)
                 ' The tab shows the field's details and its buttons
@@ -69,16 +70,17 @@ Public Class DokumentTests
                     w.Close()
                 End Sub)
 
-            ' Store as AddDocument does, with the host's keyword value
+            ' Store as AddDocument does, with the host's keyword values
             Dim datei As String = ordner.Datei("brief.txt")
             File.WriteAllText(datei, "Inhalt des Briefs")
             Dim kennung As String = "0|" & Guid.NewGuid().ToString() & "|ADRESSEN\DOKUMENT"
             Dim helper As New velbenorHelper(info, ini)
             Dim schlagwort As New DmsKeyword With {.KeywordDef = host.Einstellungen.DocumentFieldInfos(0).DmsKeywordDefs(0), .KeywordName = "Kundennummer", .KeywordValue = "4711"}
-            Assert.True(helper.AddDokumentBinary(datei, "ADRESSEN\DOKUMENT", kennung, IniEnum.DokumentenQuellen.Dokument, {schlagwort}))
+            Dim datum As New DmsKeyword With {.KeywordDef = host.Einstellungen.DocumentFieldInfos(0).DmsKeywordDefs(1), .KeywordName = "ADRESSEN#BELEGDATUM", .KeywordValue = CStr(New Date(2020, 5, 17))}
+            Assert.True(helper.AddDokumentBinary(datei, "ADRESSEN\DOKUMENT", kennung, IniEnum.DokumentenQuellen.Dokument, {schlagwort, datum}))
 
-            Dim treffer = archiv.Worker().SearchDocumentExt("Ablage", "@Rechnung#Kundennummer#4711", "@Rechnung#Kennung", "ILIKE")
-            Assert.Equal(kennung & vbCr, treffer.Single().Text)
+            Dim treffer = archiv.Worker().SearchDocumentExt("Ablage", "@Rechnung#Kundennummer#4711", "@Rechnung#Kennung#@Rechnung#Datum", "ILIKE")
+            Assert.Equal(kennung & vbCr & CStr(New Date(2020, 5, 17)) & vbCr, treffer.Single().Text)
 
             ' An archive link from the clipboard is checked against the archive
             Dim guidN As String = Guid.Parse(treffer(0).Properties.Split("#"c)(5)).ToString("N")
@@ -110,10 +112,11 @@ Public Class DokumentTests
     End Sub
 
     <Fact>
-    Public Sub Scan_schreibt_ein_PDF_mit_einer_Seite_je_Bild()
+    Public Sub Scan_wird_als_PDF_mit_einer_Seite_je_Bild_abgelegt()
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As Beispiel.Host = Nothing
-            Dim info As ZalbefenSysinfo = Umgebung(archiv, ordner, host)
+            Umgebung(archiv, ordner, host)
+            FeldKonfigurieren(host)
             Directory.CreateDirectory(ordner.Datei("Scanner"))
             For i As Integer = 1 To 2
                 Using bild As New Bitmap(100, 140)
@@ -121,14 +124,17 @@ Public Class DokumentTests
                 End Using
             Next
             Environment.SetEnvironmentVariable("TWAIN32_ORDNER", ordner.Datei("Scanner"))
-            Dim scan As New Scan(info)
-            Dialoge.Bedienen(Sub() scan.ShowDialog(),
+            ' The example's store step: source chooser, then AddDocument's scan branch
+            Dim pfad As String = Nothing
+            Dialoge.Bedienen(Sub() pfad = host.DokumentAblegenUndHolen(Nothing),
                 Sub(f)
+                    If TypeOf f Is frmInoxScanOrFile Then Dialoge.Element(Of Button)(f, "btScan").PerformClick() : Return
                     Dim menue = f.Controls.OfType(Of MenuStrip)().Single()
                     menue.Items("ToolStripScan").PerformClick()
                     menue.Items("ToolStripSpeichern").PerformClick()
                 End Sub)
-            Assert.Equal(2, Text.RegularExpressions.Regex.Matches(File.ReadAllText(scan.PdfDatei), "/Type\s*/Page\b").Count)
+            Assert.Equal(".pdf", Path.GetExtension(pfad))
+            Assert.Equal(2, Text.RegularExpressions.Regex.Matches(File.ReadAllText(pfad), "/Type\s*/Page\b").Count)
         End Using
     End Sub
 
