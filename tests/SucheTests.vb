@@ -97,24 +97,26 @@ Public Class SucheTests
     End Sub
 
     <Fact>
-    Public Sub Suchen_im_Einstellungsfenster_anzeigen_und_loeschen()
+    Public Sub Suchen_im_Einstellungsfenster_anzeigen_abbrechen_und_loeschen()
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
             Dim addin As New InxAddin With {.Settings = host.Einstellungen}
             Dim info As ZalbefenSysinfo = host.Systeminfo()
             ' Saved and mirrored into the host's settings as the wizard does it
             Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
+            Suche(info, "Kunde", IniEnum.AwlInoxSearch.CobraFeldwerte)
             Dim konfiguration As New SearchItemConf(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
             konfiguration.SeachItemsSpeichern(konfiguration.SearchInisInSearchItemsUmbauen(konfiguration.IniDateiListeLesen(info.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)))
-            Assert.Equal("Offen", host.Einstellungen.SearchItemCollection.SearchItems.Single().Caption)
+            Assert.Equal({"Kunde", "Offen"}, host.Einstellungen.SearchItemCollection.SearchItems.Select(Function(t) t.Caption).OrderBy(Function(t) t))
 
+            Dim abgebrochen As Boolean
             Dialoge.Einstellungsfenster(host,
                 Sub(f)
                     Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
                     reiter.SelectedTab = reiter.TabPages("TabStatistiken")
                     Dim liste = Dialoge.Element(Of ListBox)(f, "LstKonfigurierteStatistiken")
-                    Assert.Equal({"Offen"}, liste.Items.Cast(Of String)())
-                    liste.SelectedIndex = 0
+                    Assert.Equal({"Kunde", "Offen"}, liste.Items.Cast(Of String)().OrderBy(Function(t) t))
+                    liste.SelectedItem = "Offen"
                     Assert.Contains("Offen", Dialoge.Element(Of TextBox)(f, "txtStatistikInfo").Text)
                     Assert.Contains("Ablage", Dialoge.Element(Of TextBox)(f, "txtStatistikInfo").Text)
                     ' Listing keeps the saved search intact; edit opens the wizard with it
@@ -125,11 +127,26 @@ Public Class SucheTests
                             Assert.Equal("Rechnung", Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").Text)
                             w.Close()
                         End Sub)
-                    liste.SelectedIndex = 0
+                    ' Abbrechen ends a new search's wizard
+                    Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btStatitikNeu").PerformClick(),
+                        Sub(w)
+                            If TypeOf w Is FrmWizStatistikOpener Then
+                                Dialoge.Element(Of RadioButton)(w, "RbFreieDokumentSuche").Checked = True
+                                Dialoge.Element(Of Button)(w, "btSpeichern").PerformClick()
+                            Else
+                                Dialoge.Element(Of Button)(w, "btnAbbrechen").PerformClick()
+                                abgebrochen = Not w.Visible
+                                w.Close()
+                            End If
+                        End Sub)
+                    liste.SelectedItem = "Offen"
                     Dialoge.Element(Of Button)(f, "btStatistikLoeschen").PerformClick()
                     Assert.False(File.Exists(info.CobraServerBenutzerPfad & "Offen.ini"))
                     f.Close()
                 End Sub)
+            Assert.True(abgebrochen)
+            Assert.Equal({"Kunde.ini"}, Directory.GetFiles(info.CobraServerBenutzerPfad, "*.ini").Select(Function(d) Path.GetFileName(d)))
+            Assert.Equal("Kunde", host.Einstellungen.SearchItemCollection.SearchItems.Single().Caption)
         End Using
     End Sub
 

@@ -293,7 +293,7 @@ Public Class MainConfig
                 ' so the rebuilt list no longer contains the removed search.
                 If System.IO.File.Exists(dateiname) Then
                     System.IO.File.Delete(dateiname)
-                    SearchItemList = ItemIni.IniDateiListeLesen(dCom.CobraServerBenutzerPfad, "SearchItemList.ini")
+                    SearchItemList = ItemIni.IniDateiListeLesen(dCom.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)
                     ItemIni.SeachItemsSpeichern(ItemIni.SearchInisInSearchItemsUmbauen(SearchItemList))
                     KonfiguriertenStatistikenuebernehmen()
                 Else

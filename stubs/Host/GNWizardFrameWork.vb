@@ -100,7 +100,10 @@ Namespace GNWizardFrameWork
                                           KnoepfeSetzen()
                                       End Sub
             AddHandler _Fertig.Click, Sub() RaiseEvent FinishClick()
-            AddHandler _Abbrechen.Click, Sub() RaiseEvent CancelClick()
+            ' Cancel closes the form unless the form handles CancelClick itself
+            AddHandler _Abbrechen.Click, Sub()
+                                             If CancelClickEvent Is Nothing Then FindForm()?.Close() Else RaiseEvent CancelClick()
+                                         End Sub
             SetStyle(ControlStyles.ResizeRedraw, True)
         End Sub
 
