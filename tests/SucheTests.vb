@@ -37,7 +37,7 @@ Public Class SucheTests
             Ablegen(archiv, "4711", New Date(2020, 5, 17), "a")
             Ablegen(archiv, "4712", New Date(2021, 5, 17), "b")
             Ablegen(archiv, "5000", New Date(2020, 6, 1), "c")
-            Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
+            Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
             ini.DATUMSFELD = "Datum"
             ini.GetSetSuchfeld("Kundennummer", IniEnum.eGetSetMode.SetMode, "47")
 
@@ -103,7 +103,7 @@ Public Class SucheTests
             Dim addin As New InxAddin With {.Settings = host.Einstellungen}
             Dim info As ZalbefenSysinfo = host.Systeminfo()
             ' Saved and mirrored into the host's settings as the wizard does it
-            Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
+            Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
             Suche(info, "Kunde", IniEnum.AwlInoxSearch.CobraFeldwerte)
             Dim konfiguration As New SearchItemConf(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
             konfiguration.SeachItemsSpeichern(konfiguration.SearchInisInSearchItemsUmbauen(konfiguration.IniDateiListeLesen(info.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)))
