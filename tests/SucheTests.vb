@@ -37,7 +37,7 @@ Public Class SucheTests
             Ablegen(archiv, "4711", New Date(2020, 5, 17), "a")
             Ablegen(archiv, "4712", New Date(2021, 5, 17), "b")
             Ablegen(archiv, "5000", New Date(2020, 6, 1), "c")
-            Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
+            Dim ini As IniSearch = Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
             ini.DATUMSFELD = "Datum"
             ini.GetSetSuchfeld("Kundennummer", IniEnum.eGetSetMode.SetMode, "47")
 
