@@ -69,7 +69,7 @@ Public Class HilfsklassenTests
         Assert.Equal({"Rechnung", "Brief"}, CType(InoxFunctions.QualifierZerlegen(qualifier, "", Cobra.InoxDokKlassen), List(Of String)))
         Assert.Equal(EnumERP.Hersteller.Selectline, EnumERP.ErpHersteller("Selectline"))
         Assert.Equal(EnumERP.Hersteller.Keine_Formatierung, EnumERP.ErpHersteller("Unbekannt"))
-        Assert.Equal({"a", "", "b"}, New ClsSpaltenTyp().Stringzerlegen("a||b"))
+        Assert.Equal({"a", "", "b"}, New ClsSpaltenTyp().Stringzerlegen("a##b"))
     End Sub
 
     <Fact>

@@ -157,6 +157,8 @@ Public Class SucheTests
             Dim info As ZalbefenSysinfo = host.Systeminfo()
             Ablegen(archiv, "4711", New Date(2020, 5, 17), "a")
             Ablegen(archiv, "5000", New Date(2020, 5, 17), "b")
+            Dim meldungen As List(Of String) = Nothing
+            Dim gezeigt As New List(Of String)
             Dialoge.Einstellungsfenster(host,
                 Sub(f)
                     Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
@@ -188,18 +190,46 @@ Public Class SucheTests
                                 Dialoge.Element(Of TextBox)(w, "txtFilter").Text = "47"
                                 Dialoge.Element(Of Button)(w, "btFilterwertspeichern").PerformClick()
                                 weiter.PerformClick()
+                                Dialoge.Element(Of CheckBox)(w, "chkBoxSuchStatistikAktiv").Checked = True
+                                Dialoge.Element(Of CheckBox)(w, "ChkDatumsFilter").Checked = True
+                                Dialoge.Element(Of ComboBox)(w, "cmbDatumsfeld").SelectedItem = "Datum"
                                 Dialoge.Element(Of Button)(w, "btnFertig").PerformClick()
                             Else
                                 w.Close()
                             End If
                         End Sub)
-                    Assert.Equal({"Offen"}, Dialoge.Element(Of ListBox)(f, "LstKonfigurierteStatistiken").Items.Cast(Of String)())
+                    Dim liste = Dialoge.Element(Of ListBox)(f, "LstKonfigurierteStatistiken")
+                    Assert.Equal({"Offen"}, liste.Items.Cast(Of String)())
+                    ' Editing shows the saved column types, date filter and active flag, and Fertig keeps them
+                    liste.SelectedItem = "Offen"
+                    meldungen = Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btStatitikBearbeiten").PerformClick(),
+                        Sub(w)
+                            If Not TypeOf w Is FrmWizBerichtFreieWahl Then w.Close() : Return
+                            Dim weiter = Dialoge.Element(Of Button)(w, "btnWeiter")
+                            weiter.PerformClick()
+                            weiter.PerformClick()
+                            Dialoge.Element(Of ListBox)(w, "lstgewaehlteSchlagwoerter").SelectedIndex = 0
+                            weiter.PerformClick()
+                            gezeigt.AddRange(Dialoge.Element(Of DataGridView)(w, "DgvSpaltenTyp").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
+                            weiter.PerformClick()
+                            weiter.PerformClick()
+                            gezeigt.Add(Dialoge.Element(Of ComboBox)(w, "cmbDatumsfeld").Text)
+                            gezeigt.Add(CStr(Dialoge.Element(Of CheckBox)(w, "chkBoxSuchStatistikAktiv").Checked))
+                            Dialoge.Element(Of Button)(w, "btnFertig").PerformClick()
+                            If w.Visible Then w.Close()
+                        End Sub)
                     f.Close()
                 End Sub)
+            Assert.Equal({"Suchstatistik Erstellen"}, meldungen)
+            Assert.Equal({"Zahl", "Datum", "Datum", "True"}, gezeigt)
+            Dim gespeichert As New IniSearch(info.CobraServerBenutzerPfad & "Offen.ini", info.SystemLogfad)
+            Assert.Equal("Kundennummer=1#Datum=2", gespeichert.SPALTENTYPEN)
+            Assert.Equal("Datum", gespeichert.DATUMSFELD)
+            Assert.True(host.Einstellungen.SearchItemCollection.SearchItems.Single().Enabled)
 
-            ' Query runs the saved search: it finds the document whose customer number starts with 47
+            ' Query runs the saved search: it finds the document of the year whose customer number starts with 47
             Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
-            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, Date.MinValue, Date.MinValue, Nothing, Nothing)
+            Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, New Date(2020, 1, 1), New Date(2020, 12, 31), Nothing, Nothing)
             Assert.Equal(4711, ergebnis.SearchResultItems.Single().GetValue("Kundennummer"))
         End Using
     End Sub

@@ -1,7 +1,7 @@
 Public Class ClsSpaltenTyp
 
     ''' <summary>
-    ''' Splits on '|': "a||b" gives three items, the middle one empty.
+    ''' Splits on '#', the Separator the wizards join the entries with: "a##b" gives three items, the middle one empty.
     ''' </summary>
     Public Function Stringzerlegen(SpaltenTypString As String) As String()
         Return CType(SpaltenTypenTrennen(SpaltenTypString), String())
@@ -9,7 +9,7 @@ Public Class ClsSpaltenTyp
 
     Private Function SpaltenTypenTrennen(SpaltenTypString As String) As Object
         Dim SpaltenTypen As String()
-        SpaltenTypen = SpaltenTypString.Split("|"c)
+        SpaltenTypen = SpaltenTypString.Split("#"c)
         Return SpaltenTypen
     End Function
 

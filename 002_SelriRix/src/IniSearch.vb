@@ -135,7 +135,7 @@ Public Class IniSearch
     ''' </summary>
     Property SUCHEAKTIV() As Boolean
         Get
-            ' False selects the Boolean overload. Only "[t]" or "1", in any case, read as True;
+            ' False selects the Boolean overload. Only "[t]", "1" or "True" (as the set writes it), in any case, read as True;
             ' empty, missing or any other text reads as False.
             Dim SearchAktiv As Boolean = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.SucheAktiv, False)
             SUCHEAKTIV = SearchAktiv
@@ -282,7 +282,7 @@ Public Class IniSearch
                         Return False
                     Case "[F]"
                         Return False
-                    Case "[t]"
+                    Case "[t]", "true"
                         Return True
                     Case "0"
                         Return False
