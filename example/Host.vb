@@ -48,8 +48,8 @@ Public Class Host
         Belegdatum = Adressen.AddField(4, "BELEGDATUM", "Belegdatum")
         Dim feld As New DocumentFieldInfo With {.Field = Dokumentfeld}
         feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = "Kundennummer", .DmsKeywordType = DmsKeywordType.DocumentField, .DocumentFieldInfo = Dokumentfeld})
-        ' A date keyword reads Table.Field, as the add-in's wizard splits it
-        feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = Adressen.DisplayName & "." & Belegdatum.DisplayName, .DmsKeywordType = DmsKeywordType.Date, .DocumentFieldInfo = Dokumentfeld})
+        ' A date keyword is named by the logical names Table.Field, as the add-in's wizard saves and restores it
+        feld.DmsKeywordDefs.Add(New DmsKeywordDef With {.Name = Adressen.LogicalName & "." & Belegdatum.LogicalName, .DmsKeywordType = DmsKeywordType.Date, .DocumentFieldInfo = Dokumentfeld})
         Einstellungen.DocumentFieldInfos.Add(feld)
         Suchdienst.Settings = Einstellungen
         Container.Register(Of IDatabaseSchema)(Schema)

@@ -14,7 +14,7 @@ Public Class DokumentTests
 
     ''' <summary>
     ''' The wizard from the settings window: archive, class, identifier, the host's keywords Kundennummer
-    ''' and Adressen.Belegdatum mapped to the archive's Kundennummer and Datum
+    ''' and ADRESSEN.BELEGDATUM mapped to the archive's Kundennummer and Datum
     ''' </summary>
     Private Shared Sub FeldKonfigurieren(host As Beispiel.Host)
         Dialoge.Einstellungsfenster(host,
@@ -38,7 +38,7 @@ Public Class DokumentTests
                         Dim raster = Dialoge.Element(Of DataGridView)(w, "GridViewSchlagwoerter")
                         Assert.Equal({"Kundennummer", "Datum", "Betrag"}, raster.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
                         raster.Rows(0).Cells(1).Value = "KW~.DokumentFeld.Kundennummer"
-                        raster.Rows(1).Cells(1).Value = "Adressen.Belegdatum"
+                        raster.Rows(1).Cells(1).Value = "ADRESSEN.BELEGDATUM"
                         Dialoge.Element(Of Button)(w, "btnFertig").PerformClick()
                     End Sub)
                 ' The tab shows the field's details and its buttons
@@ -61,14 +61,16 @@ Public Class DokumentTests
             Dim ini As New IniSettings(info.IniInxSettings, info.SystemLogfad)
             Assert.Equal("Ablage", ini.GetSetDokfeld("ADRESSEN\DOKUMENT", IniEnum.DocKey.ARCHIVDB, IniEnum.eGetSetMode.GetMode))
 
-            ' Edit mode restores the saved choices
+            ' Edit mode restores the saved choices, every keyword mapping included
+            Dim gezeigt As New List(Of String)
             Dialoge.Bedienen(Sub() Call New frmWizDokKlass("Adressen.Dokument#editdokclass", ini, info).ShowDialog(),
                 Sub(w)
-                    Assert.Equal("Rechnung", Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").Text)
-                    Assert.Equal("Kennung", Dialoge.Element(Of ComboBox)(w, "cmbIdentifierWaehlen").Text)
-                    Assert.Equal("KW~.DokumentFeld.Kundennummer", Dialoge.Element(Of DataGridView)(w, "GridViewSchlagwoerter").Rows(0).Cells(1).Value)
+                    gezeigt.Add(Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").Text)
+                    gezeigt.Add(Dialoge.Element(Of ComboBox)(w, "cmbIdentifierWaehlen").Text)
+                    gezeigt.AddRange(Dialoge.Element(Of DataGridView)(w, "GridViewSchlagwoerter").Rows.Cast(Of DataGridViewRow)().Select(Function(r) "" & CStr(r.Cells(1).Value)))
                     w.Close()
                 End Sub)
+            Assert.Equal({"Rechnung", "Kennung", "KW~.DokumentFeld.Kundennummer", "ADRESSEN.BELEGDATUM", ""}, gezeigt)
 
             ' Store as AddDocument does, with the host's keyword values
             Dim datei As String = ordner.Datei("brief.txt")
