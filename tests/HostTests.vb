@@ -29,6 +29,13 @@ Public Class HostTests
             Assert.Equal({"1", "2", "3"}, addin.GetContextMenu(Nothing).Select(Function(m) m.Name))
             ' Gated members answer nothing without a licence
             Assert.Null(addin.AddDocument("x", host.Dokumentfeld, Nothing))
+
+            ' An installation that names its folder by InstallPath alone
+            Using schluessel = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\CeWare\Office Manager")
+                schluessel.SetValue("InstallPath", schluessel.GetValue("D_InstallPath"))
+                schluessel.DeleteValue("D_InstallPath")
+            End Using
+            Assert.Equal(system, host.Systeminfo().CobraServerSystempfad)
         End Using
     End Sub
 
@@ -37,10 +44,12 @@ Public Class HostTests
         Using archiv As New Archiv, ordner As New TestOrdner
             Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "falsch")
             Dim ok As Boolean
+            Dim vorgegeben As String = Nothing
             Dim fenster = Dialoge.Bedienen(Sub() host.AddinLaden(ok),
                 Sub(f)
                     If TypeOf f Is Useranmeldung Then
-                        ' The login-only mode: an empty password is refused first
+                        ' The login-only mode shows the stored user; an empty password is refused first
+                        vorgegeben = Dialoge.Element(Of TextBox)(f, "txtUsername").Text
                         Dialoge.Element(Of TextBox)(f, "txtUsername").Text = "archivar"
                         Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btSpeichern").PerformClick())
                         Assert.True(f.Visible)
@@ -52,6 +61,7 @@ Public Class HostTests
                 End Sub)
 
             Assert.Equal({"Anmeldefehler", "Anmeldung", "Laden des VelbenorProvider fehlgeschlagen.", "Lizenzsystem"}, fenster)
+            Assert.Equal("archivar", vorgegeben)
             Dim benutzerdatei As String = host.Datenpfad & "System\cinox_users.csv"
             Assert.DoesNotContain("geheim", File.ReadAllText(benutzerdatei))
             Assert.Equal("geheim", New IniUser(benutzerdatei, ordner.Datei("Logging")).GetinxPasswort(Beispiel.Host.Benutzerkuerzel, IniEnum.eGetSetMode.GetMode))

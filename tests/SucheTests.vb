@@ -66,6 +66,16 @@ Public Class SucheTests
 
             ' Without hits the search gives nothing
             Assert.Null(helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, New Date(2022, 1, 1), New Date(2022, 12, 31), Nothing, Nothing))
+
+            ' A search whose condition is Contains finds the filter value inside the keyword
+            ini.RECHERCHEBEDINGUNG = "Contains"
+            ini.GetSetSuchfeld("Kundennummer", IniEnum.eGetSetMode.SetMode, "71")
+            Assert.Equal(4711, helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, New Date(2020, 1, 1), New Date(2020, 12, 31), Nothing, Nothing).SearchResultItems.Single().GetValue("Kundennummer"))
+
+            ' A decimal column keeps values beyond the Integer range
+            Dim betrag As New SearchResultItem()
+            betrag.init(New DocumentItem, New List(Of String) From {"Betrag"}, New List(Of String) From {"3000000000"}, {"Betrag=3"})
+            Assert.Equal(3000000000D, betrag.GetValue("Betrag"))
         End Using
     End Sub
 
@@ -110,6 +120,8 @@ Public Class SucheTests
             Assert.Equal({"Kunde", "Offen"}, host.Einstellungen.SearchItemCollection.SearchItems.Select(Function(t) t.Caption).OrderBy(Function(t) t))
 
             Dim abgebrochen As Boolean
+            Dim doppelt As List(Of String) = Nothing
+            Dim offenFuerNeuenNamen As Boolean
             Dialoge.Einstellungsfenster(host,
                 Sub(f)
                     Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
@@ -134,6 +146,10 @@ Public Class SucheTests
                                 Dialoge.Element(Of RadioButton)(w, "RbFreieDokumentSuche").Checked = True
                                 Dialoge.Element(Of Button)(w, "btSpeichern").PerformClick()
                             Else
+                                ' The name of an existing search is reported, and the box stays open for another
+                                Dialoge.Element(Of Button)(w, "btnWeiter").PerformClick()
+                                doppelt = NameEingeben(w, "Offen")
+                                offenFuerNeuenNamen = Dialoge.Element(Of TextBox)(w, "txtBezeichnung").Enabled
                                 Dialoge.Element(Of Button)(w, "btnAbbrechen").PerformClick()
                                 abgebrochen = Not w.Visible
                                 w.Close()
@@ -145,10 +161,22 @@ Public Class SucheTests
                     f.Close()
                 End Sub)
             Assert.True(abgebrochen)
+            Assert.Equal({mdlGlobaleVariablen.MessageHeader}, doppelt)
+            Assert.True(offenFuerNeuenNamen)
             Assert.Equal({"Kunde.ini"}, Directory.GetFiles(info.CobraServerBenutzerPfad, "*.ini").Select(Function(d) Path.GetFileName(d)))
             Assert.Equal("Kunde", host.Einstellungen.SearchItemCollection.SearchItems.Single().Caption)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Types a search's name and leaves the box, as a user does; returns the captions of the messages shown
+    ''' </summary>
+    Private Shared Function NameEingeben(Assistent As Form, Name As String) As List(Of String)
+        Dim feld = Dialoge.Element(Of TextBox)(Assistent, "txtBezeichnung")
+        feld.Focus()
+        feld.Text = Name
+        Return Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(Assistent, "btnAbbrechen").Focus())
+    End Function
 
     <Fact>
     Public Sub Neue_freie_Suche_im_Assistenten()
@@ -171,8 +199,9 @@ Public Class SucheTests
                             ElseIf TypeOf w Is FrmWizBerichtFreieWahl Then
                                 Dim weiter = Dialoge.Element(Of Button)(w, "btnWeiter")
                                 weiter.PerformClick()
-                                Dialoge.Element(Of TextBox)(w, "txtBezeichnung").Text = "Offen"
+                                ' The archive first, then the name
                                 Dialoge.Element(Of ComboBox)(w, "cmbArchiveDb").SelectedItem = "Ablage"
+                                NameEingeben(w, "Offen")
                                 weiter.PerformClick()
                                 Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").SelectedItem = "Rechnung"
                                 Dim alle = Dialoge.Element(Of ListBox)(w, "lstAlleSchlagwoerter")
@@ -222,6 +251,7 @@ Public Class SucheTests
                 End Sub)
             Assert.Equal({"Suchstatistik Erstellen"}, meldungen)
             Assert.Equal({"Zahl", "Datum", "Datum", "True"}, gezeigt)
+            Assert.Equal({"Offen.ini"}, Directory.GetFiles(info.CobraServerBenutzerPfad).Select(Function(d) Path.GetFileName(d)))
             Dim gespeichert As New IniSearch(info.CobraServerBenutzerPfad & "Offen.ini", info.SystemLogfad)
             Assert.Equal("Kundennummer=1#Datum=2", gespeichert.SPALTENTYPEN)
             Assert.Equal("Datum", gespeichert.DATUMSFELD)
@@ -231,6 +261,69 @@ Public Class SucheTests
             Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
             Dim ergebnis As QueryResult = helper.GetQuery(info.CobraServerBenutzerPfad & "Offen.ini", Nothing, New Date(2020, 1, 1), New Date(2020, 12, 31), Nothing, Nothing)
             Assert.Equal(4711, ergebnis.SearchResultItems.Single().GetValue("Kundennummer"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Neue_Cobra_Suche_im_Assistenten()
+        Using archiv As New Archiv, ordner As New TestOrdner
+            Dim host As New Beispiel.Host(ordner.Pfad, CStr(archiv.Port), "archivar", "geheim")
+            Dim info As ZalbefenSysinfo = host.Systeminfo()
+            Dim gesehen As New List(Of String)
+            Dialoge.Einstellungsfenster(host,
+                Sub(f)
+                    ' Two saved searches, and a document field after the settings' CONFIG section
+                    Suche(info, "Offen", IniEnum.AwlInoxSearch.FreieEingabe)
+                    Suche(info, "Alt", IniEnum.AwlInoxSearch.FreieEingabe)
+                    Dim einstellungen As New IniSettings(info.IniInxSettings, info.SystemLogfad)
+                    Dim konfiguration As New SearchItemConf(info, einstellungen)
+                    konfiguration.SeachItemsSpeichern(konfiguration.SearchInisInSearchItemsUmbauen(konfiguration.IniDateiListeLesen(info.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)))
+                    einstellungen.USERCHANGED = Beispiel.Host.Benutzerkuerzel
+                    einstellungen.GetSetDokfeld("ADRESSEN\DOKUMENT", IniEnum.DocKey.FIELDFULLCAPTION, IniEnum.eGetSetMode.SetMode, "Adressen.Dokument")
+                    Dim reiter = Dialoge.Element(Of TabControl)(f, "TabControl1")
+                    reiter.SelectedTab = reiter.TabPages("TabStatistiken")
+                    Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(f, "btStatitikNeu").PerformClick(),
+                        Sub(w)
+                            If TypeOf w Is FrmWizStatistikOpener Then
+                                Dialoge.Element(Of RadioButton)(w, "rbcobraDokumentSuche").Checked = True
+                                Dialoge.Element(Of Button)(w, "btSpeichern").PerformClick()
+                            ElseIf TypeOf w Is FrmWizBerichtCobraSuche Then
+                                Dim weiter = Dialoge.Element(Of Button)(w, "btnWeiter")
+                                weiter.PerformClick()
+                                ' The archive first, then a name that is taken, then a new one
+                                Dialoge.Element(Of ComboBox)(w, "cmbArchiveDb").SelectedItem = "Ablage"
+                                gesehen.AddRange(NameEingeben(w, "Offen"))
+                                gesehen.Add(CStr(Dialoge.Element(Of TextBox)(w, "txtBezeichnung").Enabled))
+                                NameEingeben(w, "Kunde")
+                                weiter.PerformClick()
+                                Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").SelectedItem = "Rechnung"
+                                Dialoge.Element(Of ListBox)(w, "lstAlleSchlagwoerter").SelectedItem = "Kundennummer"
+                                Dialoge.Element(Of Button)(w, "btLinksRechts").PerformClick()
+                                Dialoge.Element(Of ListBox)(w, "lstgewaehlteSchlagwoerter").SelectedIndex = 0
+                                weiter.PerformClick()
+                                weiter.PerformClick()
+                                Dim feld = Dialoge.Element(Of ComboBox)(w, "cmbDokumentenfeld")
+                                weiter.PerformClick()
+                                ' Fertig without a document field saves nothing and keeps the wizard open
+                                gesehen.AddRange(Dialoge.Bedienen(Sub() Dialoge.Element(Of Button)(w, "btnFertig").PerformClick()))
+                                gesehen.Add(CStr(w.Visible))
+                                gesehen.Add(CStr(File.Exists(info.CobraServerBenutzerPfad & "Kunde.ini")))
+                                If feld.Items.Count > 0 Then feld.SelectedIndex = 0
+                                Dialoge.Element(Of Button)(w, "btnFertig").PerformClick()
+                                If w.Visible Then w.Close()
+                            Else
+                                w.Close()
+                            End If
+                        End Sub)
+                    f.Close()
+                End Sub)
+            Assert.Equal({"Bezeichnung", "True", "Hinweis", "True", "False"}, gesehen)
+            ' Saved under the name typed after the archive was chosen
+            Assert.Equal({"Alt.ini", "Kunde.ini", "Offen.ini"}, Directory.GetFiles(info.CobraServerBenutzerPfad).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(d) d))
+            Dim gespeichert As New IniSearch(info.CobraServerBenutzerPfad & "Kunde.ini", info.SystemLogfad)
+            Assert.Equal("Kundennummer", gespeichert.LISTFIELDS)
+            Assert.Equal("ADRESSEN\DOKUMENT", gespeichert.CobraDokTabelleReal)
+            Assert.Contains("Kunde", host.Einstellungen.SearchItemCollection.SearchItems.Select(Function(t) t.Caption))
         End Using
     End Sub
 

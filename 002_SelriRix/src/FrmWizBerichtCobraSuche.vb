@@ -143,6 +143,11 @@ Public Class FrmWizBerichtCobraSuche
 	''' form closes either way.
 	''' </summary>
 	Private Sub WizardTemplate1_FinishClick() Handles WizardStatistikenErstellen.FinishClick
+		' Without a document field nothing is saved and the wizard stays open.
+		If cmbDokumentenfeld.Text = "" Then
+			MessageBox.Show("Bitte wählen Sie ein Datenbankfeld für die Suche.", My.Resources.Strings.FrmSchlagwortFeldwahl_Bedienhinweis_Label, MessageBoxButtons.OK, MessageBoxIcon.Information)
+			Exit Sub
+		End If
 		SpeicherprozessAusfuehren()
         AbschlussDialogAbgeschlossen = True
         Me.Close()
@@ -187,6 +192,8 @@ Public Class FrmWizBerichtCobraSuche
 		End If
 
 		If currentPage Is WizPageSchlagwoerterWaehlen Then
+			' Name and archive are both final here, whichever was entered first.
+			If _configmode = IniEnum.ConfigMode.neu Then StatistikDateiName = _zalbefenSysInfo.CobraServerBenutzerPfad & txtBezeichnung.Text.Trim & ".ini"
 			WizPageSchlagwoerterWaehlen.HasFinishButton = False
 			WizPageSchlagwoerterWaehlen.HasNextButton = True
 			WizPageSchlagwoerterWaehlen.HasPreviousButton = True
@@ -302,12 +309,15 @@ Public Class FrmWizBerichtCobraSuche
 		Dim searchItemMitdeleteDate = _searchitems.SearchItemCaptionsLiefern
 		For Each item In searchItemMitdeleteDate
 			' Duplicate names are checked only for names longer than two characters, with an
-			' exact, case-sensitive comparison against existing captions.
+			' exact, case-sensitive comparison against existing captions. A duplicate keeps the
+			' field open for a new name, whatever caption came before it.
 			If txtBezeichnung.Text.Length > 2 Then
 				If txtBezeichnung.Text = item Then
+					txtBezeichnung.Enabled = True
 					MessageBox.Show(My.Resources.Strings.FrmWizBerichtCobraSuche_txtBezeichnung_Leave_Name + txtBezeichnung.Text + My.Resources.Strings.FrmWizBerichtCobraSuche_txtBezeichnung_Leave_bereits_vorhanden, My.Resources.Strings.SchemaModulSelectionFrmFehler_Label3Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 					txtBezeichnung.Focus()
 					txtBezeichnung.SelectAll()
+					Exit For
 				Else
 					txtBezeichnung.Enabled = False
 				End If
@@ -364,9 +374,9 @@ Public Class FrmWizBerichtCobraSuche
         End If
 
         If _configmode = IniEnum.ConfigMode.neu Then
-			' The INI file name is taken from the name at the moment an archive is picked. No
-			' separator is inserted, so CobraServerBenutzerPfad must already end with one. For a
-			' name "Umsatz" the file is CobraServerBenutzerPfad & "Umsatz.ini".
+			' The INI file name is taken from the name when an archive is picked, and again when the
+			' keyword page is entered. No separator is inserted, so CobraServerBenutzerPfad must
+			' already end with one. For a name "Umsatz" the file is CobraServerBenutzerPfad & "Umsatz.ini".
 			StatistikDateiName = _zalbefenSysInfo.CobraServerBenutzerPfad & txtBezeichnung.Text.Trim & ".ini"
 		End If
 		If _configmode = IniEnum.ConfigMode.konfiguriert Then
@@ -792,8 +802,7 @@ Sie haben die Möglichkeit Berichte für Cobra Suche Menü erstellen"
         Dim tren() As String
         Dim Schlagwort As String
 		Try
-            ' In new mode StatistikDateiName is set only in DokumentenKlassenLesen, so an archive
-            ' must have been selected before saving.
+            ' In new mode StatistikDateiName is set when the keyword page is entered.
             Dim myDate As New IniSearch(StatistikDateiName, _zalbefenSysInfo.SystemLogfad)
             myDate.CAPTION = txtBezeichnung.Text
 			

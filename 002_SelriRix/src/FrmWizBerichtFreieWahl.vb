@@ -192,6 +192,8 @@ Public Class FrmWizBerichtFreieWahl
 
 
         If CType(page, GNWizardFrameWork.WizardPage) Is WizPageSchlagwoerterWaehlen Then
+            ' Name and archive are both final here, whichever was entered first.
+            If Me.ConfigMode = IniEnum.ConfigMode.neu Then StatistikDateiName = objZalbefenSysInfo.CobraServerBenutzerPfad & Me.txtBezeichnung.Text & ".ini"
             WizPageSchlagwoerterWaehlen.HasFinishButton = False
             WizPageSchlagwoerterWaehlen.HasNextButton = True
             WizPageSchlagwoerterWaehlen.HasPreviousButton = True
@@ -346,12 +348,15 @@ Public Class FrmWizBerichtFreieWahl
 
         For Each Item As String In objItemCaption
             ' Names of two characters or fewer skip the duplicate check. With no existing captions
-            ' nothing happens.
+            ' nothing happens. A duplicate keeps the field open for a new name, whatever caption came
+            ' before it.
             If txtBezeichnung.Text.Length > 2 Then
                 If txtBezeichnung.Text = Item Then
+                    txtBezeichnung.Enabled = True
                     MessageBox.Show(mdlGlobaleVariablen.MessageName1 & txtBezeichnung.Text & mdlGlobaleVariablen.MessageName2, mdlGlobaleVariablen.MessageHeader, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     txtBezeichnung.Focus()
                     txtBezeichnung.SelectAll()
+                    Exit For
                 Else
                     txtBezeichnung.Enabled = False
                 End If
@@ -408,9 +413,8 @@ Public Class FrmWizBerichtFreieWahl
         End If
 
         If Me.ConfigMode = IniEnum.ConfigMode.neu Then
-            ' The name is read only at this moment, and no separator is inserted. A name typed
-            ' after the archive was chosen is not in the file name until the archive is chosen
-            ' again.
+            ' No separator is inserted. The name is read again when the keyword page is entered,
+            ' so a name typed after the archive was chosen is in the file name too.
             StatistikDateiName = objZalbefenSysInfo.CobraServerBenutzerPfad & Me.txtBezeichnung.Text & ".ini"
         End If
 

@@ -386,6 +386,9 @@ Public Class InxAddin
 
                     End If
 
+                Else
+                    ' Not stored: a scan's file exists, but no item is returned for it.
+                    kontrolle = False
                 End If
             End If
 

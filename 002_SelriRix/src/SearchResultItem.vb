@@ -84,7 +84,7 @@ Public Class SearchResultItem
                                                 ' separator in stored values must match it.
                                                 ' Unreadable values give Integer 0, not Decimal 0.
                                                 If IsNumeric(wert) Then
-                                                    Dim value As Integer
+                                                    Dim value As Decimal
                                                     Dim pares As Boolean = Decimal.TryParse(wert, value)
                                                     If pares Then
                                                         Return Decimal.Parse(wert)

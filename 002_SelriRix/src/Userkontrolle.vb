@@ -155,7 +155,7 @@ Public Class Userkontrolle
 
         Dim UserForm As New Useranmeldung(cls_bscsysinfo, cls_initsetting)
         With UserForm
-            InxUsername = .Username
+            .Username = InxUsername
             .Configuration = False
 
             .ShowDialog()

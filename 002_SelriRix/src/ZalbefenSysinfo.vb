@@ -230,9 +230,9 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Else
                 ' D_InstallPath takes precedence over InstallPath.
-                If My.Computer.Registry.GetValue(RegPathName, "D_InstallPath", String.Empty) IsNot Nothing Then
+                If My.Computer.Registry.GetValue(RegPathName, "D_InstallPath", Nothing) IsNot Nothing Then
                     strCobraLocal = CType(My.Computer.Registry.GetValue(RegPathName, "D_InstallPath", Nothing), String)
-                ElseIf My.Computer.Registry.GetValue(RegPathName, "InstallPath", String.Empty) IsNot Nothing Then
+                ElseIf My.Computer.Registry.GetValue(RegPathName, "InstallPath", Nothing) IsNot Nothing Then
                     strCobraLocal = CStr(My.Computer.Registry.GetValue(RegPathName, "InstallPath", String.Empty))
                 Else
                     strCobraLocal = String.Empty

@@ -134,9 +134,9 @@ Public Class velbenorHelper
                 Dim tmpsearchmethode As String
                 Dim TmpSearchBedingung As String = _IniSearch.RECHERCHEBEDINGUNG.ToUpper()
                 Select Case TmpSearchBedingung
-                    Case "Contains"
+                    Case "CONTAINS"
                         tmpsearchmethode = "ILIKE"
-                    Case "StartsWith"
+                    Case "STARTSWITH"
                         tmpsearchmethode = "IRLIKE"
                     Case Else
                         tmpsearchmethode = "IRLIKE"

@@ -88,7 +88,7 @@ Friend Module FileHelpers
 
         Dim strSplitArray As String() = New String(1) {}
         Dim str As String = NurIniDateiname
-        If Not NurIniDateiname Is Nothing Or NurIniDateiname = "" Then
+        If Not NurIniDateiname Is Nothing AndAlso NurIniDateiname <> "" Then
             ' Only the part after the last path separator is split at dots. A name with several
             ' dots, such as daten.v1.ini, gives three elements rather than two.
             If str.Contains(Chr(92)) Then
