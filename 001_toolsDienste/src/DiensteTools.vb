@@ -77,14 +77,15 @@ Public Class DiensteTools
         Try
             ' An unknown name skips the block and the function returns the default False.
             If DienstVorhanden(DienstDisplayName) Then
-                Dim dienst As New System.ServiceProcess.ServiceController(DienstDisplayName)
+                Using dienst As New System.ServiceProcess.ServiceController(DienstDisplayName)
 
-                '' get the status of the service
-                If dienst.Status = ServiceProcess.ServiceControllerStatus.Running Then
-                    Return True
-                Else
-                    Return False
-                End If
+                    '' get the status of the service
+                    If dienst.Status = ServiceProcess.ServiceControllerStatus.Running Then
+                        Return True
+                    Else
+                        Return False
+                    End If
+                End Using
             End If
         Catch ex As Exception
             ' Any failure while reading the status is reported as not running.
@@ -108,15 +109,15 @@ Public Class DiensteTools
                 If StartService = True Then
                     If dienst.Status <> ServiceProcess.ServiceControllerStatus.Running Then
                         dienst.Start()
-                        ' WaitForStatus has no timeout here, so the call blocks until the service
-                        ' reports Running.
-                        dienst.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running)
+                        ' A service that does not report Running within the timeout ends in a
+                        ' TimeoutException, which gives False below.
+                        dienst.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running, TimeSpan.FromSeconds(30))
                         Return True
                     End If
                 Else
                     If dienst.Status = ServiceProcess.ServiceControllerStatus.Running Then
                         dienst.Stop()
-                        dienst.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped)
+                        dienst.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
                         Return True
                     End If
                 End If
@@ -129,6 +130,8 @@ Public Class DiensteTools
             End If
         Catch ex As Exception
             Return False
+        Finally
+            dienst.Close()
         End Try
 
     End Function

@@ -24,7 +24,12 @@ Public Class cryptAES
 
                 Using stream As New CryptoStream(buffer, algorithm.CreateDecryptor(), CryptoStreamMode.Read)
                     Dim bytesToDecrypt As Byte() = New Byte(CInt(buffer.Length - 1)) {}
-                    Dim bytesDecrypted As Integer = stream.Read(bytesToDecrypt, 0, CInt(buffer.Length))
+                    ' A read may return fewer bytes than asked for, so it is repeated until the end.
+                    Dim bytesDecrypted As Integer = 0, bytesRead As Integer
+                    Do
+                        bytesRead = stream.Read(bytesToDecrypt, bytesDecrypted, bytesToDecrypt.Length - bytesDecrypted)
+                        bytesDecrypted += bytesRead
+                    Loop While bytesRead > 0
                     Dim plainText As String = Encoding.Unicode.GetString(bytesToDecrypt, 0, bytesDecrypted)
                     Return plainText
                 End Using

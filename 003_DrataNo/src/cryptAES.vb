@@ -46,7 +46,12 @@ Public Class cryptAES
 
 				Using cryptoStream As New CryptoStream(memoryStream, algorithm.CreateDecryptor, CryptoStreamMode.Read)
 					Dim plainBytes(memoryStream.Length - 1) As Byte
-					Dim plainCount As Integer = cryptoStream.Read(plainBytes, 0, memoryStream.Length)
+					' A read may return fewer bytes than asked for, so it is repeated until the end.
+					Dim plainCount As Integer = 0, gelesen As Integer
+					Do
+						gelesen = cryptoStream.Read(plainBytes, plainCount, plainBytes.Length - plainCount)
+						plainCount += gelesen
+					Loop While gelesen > 0
 
 					decryptTextResult = Encoding.Unicode.GetString(plainBytes, 0, plainCount)
 				End Using
