@@ -101,6 +101,7 @@ Public Class Host
         Dim helper As New velbenorHelper(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
         Dim quelle As New frmInoxScanOrFile
         quelle.ShowDialog()
+        quelle.Dispose()
         ' AddDocument's steps in its order: the settings ini is made anew from the host's text first
         info.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read)
         Dim feld As String = Adressen.LogicalName & "\" & Dokumentfeld.LogicalName
@@ -110,6 +111,7 @@ Public Class Host
             Dim win As New Scan(info)
             win.ShowDialog()
             Datei = win.PdfDatei
+            win.Dispose()
             If Not File.Exists(Datei) Then Return Nothing
         End If
         Dim schlagworte As DmsKeywordDef() = Einstellungen.DocumentFieldInfos(0).DmsKeywordDefs.ToArray()

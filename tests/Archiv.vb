@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 
 ''' <summary>
 ''' The archive server replacement hosted in-process on a free port of 127.0.0.1, with a data file
-''' of one user, one archive and one document class
+''' of users, archives and their document classes
 ''' </summary>
 Public Class Archiv
     Implements IDisposable
@@ -16,7 +16,7 @@ Public Class Archiv
         File.WriteAllLines(Ordner.Datei("archiv.ini"), {
             "[Benutzer]", "archivar=geheim", "leser=lesen",
             "[Archiv~Ablage]", "Rechnung=Kennung,Kundennummer,Datum,Betrag", "Brief=Kundennummer",
-            "[Archiv~Alt]", "Akte=Nummer"})
+            "[Archiv~Alt]", "Kennung=Nummer", "Akte=Nummer"})
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
         Port = CType(listener.LocalEndpoint, IPEndPoint).Port

@@ -68,9 +68,16 @@ Public Class DokumentTests
                     gezeigt.Add(Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").Text)
                     gezeigt.Add(Dialoge.Element(Of ComboBox)(w, "cmbIdentifierWaehlen").Text)
                     gezeigt.AddRange(Dialoge.Element(Of DataGridView)(w, "GridViewSchlagwoerter").Rows.Cast(Of DataGridViewRow)().Select(Function(r) "" & CStr(r.Cells(1).Value)))
+                    ' Another archive whose first class is named like the chosen identifier
+                    Try
+                        Dialoge.Element(Of ComboBox)(w, "cmbArchiveDb").SelectedItem = "Alt"
+                    Catch ex As Exception
+                        gezeigt.Add(ex.GetType().Name)
+                    End Try
+                    gezeigt.AddRange(Dialoge.Element(Of ComboBox)(w, "cmbDokumentenklasse").Items.Cast(Of String)())
                     w.Close()
                 End Sub)
-            Assert.Equal({"Rechnung", "Kennung", "KW~.DokumentFeld.Kundennummer", "ADRESSEN.BELEGDATUM", ""}, gezeigt)
+            Assert.Equal({"Rechnung", "Kennung", "KW~.DokumentFeld.Kundennummer", "ADRESSEN.BELEGDATUM", "", "Akte"}, gezeigt)
 
             ' Store as AddDocument does, with the host's keyword values
             Dim datei As String = ordner.Datei("brief.txt")
@@ -92,11 +99,12 @@ Public Class DokumentTests
             Assert.Equal("", helper.GetDokPropertiesWebLink(link.GetArchiveName, link.GetDokumentUID))
             Assert.Null(helper.GetDokPropertiesWebLink("Ablage", Guid.NewGuid().ToString("N")))
 
-            ' Open by each kind of identifier
+            ' Open by each kind of identifier; an identifier the archive does not hold gives no file
             For Each art As String In {kennung, "1|" & treffer(0).ID & "|Ablage", "3|" & guidN & "|Ablage"}
                 Dim pfad As String = helper.GetDokumentFromArchiv(art)
                 Assert.Equal("Inhalt des Briefs", File.ReadAllText(pfad))
             Next
+            Assert.Equal("", helper.GetDokumentFromArchiv("0|" & Guid.NewGuid().ToString() & "|ADRESSEN\DOKUMENT"))
         End Using
     End Sub
 

@@ -104,6 +104,7 @@ Public Class HilfsklassenTests
             Dim host As New Beispiel.Host(ordner.Pfad, "1", "archivar", "geheim")
             Dim info As ZalbefenSysinfo = host.Systeminfo()
             Dim worker As New ClsQueryWorker(info, New IniSettings(info.IniInxSettings, info.SystemLogfad))
+            worker.SpaltenTypenArr = "Belegdatum=2"
             worker.StartQuery(IniEnum.AwlInoxSearch.FreieEingabe, ClsQueryWorker.QueryTypEnum.QueryOhneDatum)
             Dim fenster As Form = Application.OpenForms.Cast(Of Form)().Single(Function(f) TypeOf f Is frmFortschritt)
             Assert.True(fenster.Visible)

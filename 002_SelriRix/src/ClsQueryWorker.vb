@@ -20,7 +20,7 @@ Public Class ClsQueryWorker
     Private DatumsFeldName As String
     Private DateIdx As Int32
     Private SpaltenTypString As String
-    Private SpaltenTypArr As String() 'Abstimmung der Indizes mit inx.Browsen.SpaltenTypArr()
+    Private SpaltenTypArr(1) As String 'Abstimmung der Indizes mit inx.Browsen.SpaltenTypArr()
     Private DatumVon As Date
     Private DatumBis As Date
     Private DateiSuchname As String

@@ -276,7 +276,7 @@ Public Class IniSettings
     Private Function BuildIniPath(iniFile As String) As Boolean
 
         Dim dicName As String = System.IO.Path.GetDirectoryName(iniFile)
-        If Directory.Exists(dicName) = False Then
+        If dicName <> "" AndAlso Directory.Exists(dicName) = False Then
             Try
                 Directory.CreateDirectory(dicName)
             Catch ex As Exception

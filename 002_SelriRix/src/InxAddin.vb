@@ -251,6 +251,7 @@ Public Class InxAddin
             If win.AddDokumentQuelle = IniEnum.DokumentenQuellen.DokumentZuordnungAbgebrochen Then
                 barchtigeFilename = False
             End If
+            win.Dispose()
 
             Return barchtigeFilename
 
@@ -311,6 +312,7 @@ Public Class InxAddin
                 Dim win As New Scan(systemInfo)
                 Call win.ShowDialog()
                 fileName = win.PdfDatei
+                win.Dispose()
 
                 'Kontrolle ob File vorhanden, wenn ja dann weiter sonst Fehleranzeige
                 If File.Exists(fileName) Then
@@ -482,6 +484,7 @@ Public Class InxAddin
             .Left = CInt(Math.Round((screenBounds.Width - configForm.Width) / 2, 0))
             .Top = CInt(Math.Round((screenBounds.Height - configForm.Height) / 2, 0))
             .ShowDialog()
+            .Dispose()
         End With
 
         Return True

@@ -18,8 +18,10 @@ Public Class Scan
     Private Sub Twain32_AcquireCompleted(sender As Object, e As EventArgs) _
     Handles Twain32.AcquireCompleted
         Try
-            ' Releases the previous preview before a new acquire replaces the list.
+            ' Releases the previous preview and pages before a new acquire replaces the list.
             If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+            PictureBox1.Image = Nothing
+            If Bilder IsNot Nothing Then Bilder.ForEach(Sub(b) b.Dispose())
             Bilder = New List(Of Image)
             For i As Integer = 0 To Twain32.ImageCount - 1
                 Bilder.Add(Twain32.GetImage(i))
@@ -57,7 +59,7 @@ Public Class Scan
 
                 ' The name is the current time as yyyyMMddHHmmss, so it is unique only to the
                 ' second; two saves within one second get the same name.
-                PdfDatei = Path.Combine(_zalbefenSysinfo.InxTempVerzeichnisDokumentenvorschau, DateTime.Now.ToString("yyyy") & DateTime.Now.ToString("MM") & DateTime.Now.ToString("dd") & DateTime.Now.ToString("HH") & DateTime.Now.ToString("mm") & DateTime.Now.ToString("ss") & ".pdf")
+                PdfDatei = Path.Combine(_zalbefenSysinfo.InxTempVerzeichnisDokumentenvorschau, DateTime.Now.ToString("yyyyMMddHHmmss") & ".pdf")
                 Dim pdfDoc = New PDFDocument(Me.PdfDatei, pdfCreationOptions)
                 For i As Integer = 0 To Me.Bilder.Count - 1
                     Dim image As Image = Me.Bilder(i)

@@ -129,9 +129,8 @@ Public Class SearchResultItem
             Return Nothing
         End If
 
-        ' Reached when the column's position has no value in _WerteList. In that case the column
-        ' name is returned as the value.
-        Return columnName
+        ' Reached when the column's position has no value in _WerteList: the cell has no value.
+        Return Nothing
 
     End Function
 

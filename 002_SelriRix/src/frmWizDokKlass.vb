@@ -243,10 +243,10 @@ Public Class frmWizDokKlass
         If Not Dokklassenliste Is Nothing AndAlso Dokklassenliste.Count > 0 Then
             For i As Integer = 0 To Dokklassenliste.Count - 1
                 ' An entry equal to the current identifier text is not offered as a document
-                ' class.
+                ' class; the others are added after it.
                 If Dokklassenliste(i) <> Me.cmbIdentifierWaehlen.Text Then
                     With Me.cmbDokumentenklasse
-                        .Items.Insert(i, Dokklassenliste(i))
+                        .Items.Add(Dokklassenliste(i))
                         .Sorted = True
                         .DropDownStyle = ComboBoxStyle.DropDownList
                     End With

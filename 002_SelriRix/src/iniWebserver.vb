@@ -35,7 +35,7 @@ Public Class iniWebserver
 
         Dim dicName As String = System.IO.Path.GetDirectoryName(iniFile)
 
-        If Directory.Exists(dicName) = False Then
+        If dicName <> "" AndAlso Directory.Exists(dicName) = False Then
             Try
                 Directory.CreateDirectory(dicName)
             Catch ex As Exception

@@ -509,7 +509,7 @@ Public Class velbenorHelper
                         Dim ihmdhadskm As String = DatumTmp.Substring(0, 3)
                         If (IsNumeric(ihmdhadskm)) Then
 
-                            Dim strfDate As String = "0123456789"
+                            Dim strfDate As String = "0123456789. "
                             Dim strRes As String
                             alreadyhasDate = True
                             Dim i As Integer
@@ -610,8 +610,9 @@ Public Class velbenorHelper
                     Dim Searchreturnstring As String = _ZalbefenSysInfo.DokKlassPrefix & _IniSettings.GetSetDokfeld(IniSettingsPfad, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, "") & "#" & _IniSettings.GetSetDokfeld(IniSettingsPfad, IniEnum.DocKey.IDENTIFIERFELD, IniEnum.eGetSetMode.GetMode, "") & _ZalbefenSysInfo.Separator & _ZalbefenSysInfo.DokKlassPrefix & _IniSettings.GetSetDokfeld(IniSettingsPfad, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, "") & "#R"
                     Dim DokIds As List(Of DrataNo.DrataNo.InxWorker.Documents) = _IxWorker.SearchDocument(Archive, Searchitem, Searchreturnstring, "IRLIKE")
                     Dim DokId As String = GetDokumentIDFromDocumentsList(DokIds)
-                    ' The ID of the first hit is converted with CInt, so an empty ID from a search
-                    ' with no hits throws here.
+                    ' The ID of the first hit is converted with CInt; a search with no hits gives an
+                    ' empty path, as a failed fetch below does.
+                    If DokId = String.Empty Then Return String.Empty
                     Return _IxWorker.GetDokument(_IniSettings.GetSetDokfeld(IniSettingsPfad, IniEnum.DocKey.ARCHIVDB, IniEnum.eGetSetMode.GetMode, ""), CInt(DokId))
                 ' Indicator 1 is the form built by GetQuery: the key is the numeric document ID
                 ' and the third part is the archive name.
