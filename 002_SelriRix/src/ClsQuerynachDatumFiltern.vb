@@ -113,6 +113,8 @@ Public Class ClsQuerynachDatumFiltern
         Dim liDataRows() As DataRow
         Dim DokRow As DataRow
         Dim liListe As List(Of String)
+        ' Rows of an earlier call are dropped, so only this list is filtered.
+        _dokTable.Rows.Clear()
         For Each s_DatenRecord As String In DokListe
             ' CChar takes only the first character of the separator.
             DateArr = s_DatenRecord.Split(CChar(_zalbefenSysInfo.Separator))

@@ -430,7 +430,7 @@ Public Class FrmWizBerichtCobraSuche
 		Me.Cursor = Cursors.WaitCursor
 		If cmbDokumentenklasse.Text = "" Then
 			Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap06(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
-			WizPageDbWaehlen.HasNextButton = False
+			WizPageSchlagwoerterWaehlen.HasNextButton = False
 			' Both lists are emptied on every class change so fields of different classes never
 			' mix.
 			lstAlleSchlagwoerter.Items.Clear()
@@ -438,7 +438,7 @@ Public Class FrmWizBerichtCobraSuche
 			btLinksRechts.Enabled = False
 			btRechtsLinks.Enabled = False
 		Else
-			WizPageDbWaehlen.HasNextButton = True
+			WizPageSchlagwoerterWaehlen.HasNextButton = True
 			Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap08(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
 			' The lists are cleared before SchlagwortFeldwahl refills them, because it only adds
 			' items.
@@ -650,6 +650,7 @@ Public Class FrmWizBerichtCobraSuche
         Dim item As String
         ' Each document field becomes one drop-down entry in the padded caption/field format.
         Dim listItems As List(Of String) = _iniSettings.GetAllDokumentFields(False)
+        cmbDokumentenfeld.Items.Clear()
         If Not listItems Is Nothing Then
             If listItems.Count > 0 Then
                 For Each item In listItems

@@ -445,7 +445,7 @@ Public Class FrmWizBerichtFreieWahl
         'Bestück die Suchfelder
         If cmbDokumentenklasse.Text = "" Then
             Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.ResourceBitmap06(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
-            WizPageDbWaehlen.HasNextButton = False
+            WizPageSchlagwoerterWaehlen.HasNextButton = False
             lstAlleSchlagwoerter.Items.Clear()
             Me.lstgewaehlteSchlagwoerter.Items.Clear()
 
@@ -454,7 +454,7 @@ Public Class FrmWizBerichtFreieWahl
 
         Else
 
-            WizPageDbWaehlen.HasNextButton = True
+            WizPageSchlagwoerterWaehlen.HasNextButton = True
             Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.ResourceBitmap08(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
             lstAlleSchlagwoerter.Items.Clear()
             Me.lstgewaehlteSchlagwoerter.Items.Clear()

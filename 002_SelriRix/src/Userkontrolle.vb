@@ -145,8 +145,8 @@ Public Class Userkontrolle
                 ' written.
                 cls_initsetting.USERCHANGED = cls_bscsysinfo.UserShortname
                 cls_bscsysinfo.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.write)
-                .Dispose()
             End If
+            .Dispose()
 
         End With
 
@@ -164,6 +164,7 @@ Public Class Userkontrolle
                 InxUsername = .Username
                 InxPasswort = .Passwort
             End If
+            .Dispose()
 
         End With
 

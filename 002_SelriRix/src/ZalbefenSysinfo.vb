@@ -264,6 +264,7 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' which is the form Registry.GetValue expects.
                 Cobra5RegistryPfad = officeMan5x64Key.ToString()
                 officeMan5x64Key.Close()
+                If officeMan5x86Key IsNot Nothing Then officeMan5x86Key.Close()
             ElseIf officeMan5x86Key IsNot Nothing Then
                 Cobra5RegistryPfad = officeMan5x86Key.ToString()
                 officeMan5x86Key.Close()
@@ -292,8 +293,8 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
 
     ''' <summary>
     ''' The read direction copies the ProviderSettings application setting into the INI file. The
-    ''' write direction copies the INI file back into that setting. Exceptions are swallowed and the
-    ''' current returnValue is returned.
+    ''' write direction copies the INI file back into that setting. Exceptions are swallowed and give
+    ''' False.
     ''' </summary>
     Public Function ProviderSettingsLesenSchreiben(ReadWrite As IniEnum.ConfigReadWrite) As Boolean
         Dim returnValue As Boolean = False
@@ -362,7 +363,7 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
 
         Catch ex As Exception
-
+            returnValue = False
         End Try
 
         Return returnValue

@@ -524,6 +524,8 @@ Public Class frmWizDokKlass
 
 
     Private Sub DGV_Eigenschaften_passen(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles GridViewSchlagwoerter.CellMouseClick
+        ' A grid without rows has no current cell.
+        If GridViewSchlagwoerter.CurrentCell Is Nothing Then Exit Sub
         Dim CursorPosition As Integer = GridViewSchlagwoerter.CurrentCell.RowIndex
         Select Case GridViewSchlagwoerter.CurrentCell.ColumnIndex
             Case 0

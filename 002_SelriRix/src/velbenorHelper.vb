@@ -94,8 +94,9 @@ Public Class velbenorHelper
             Dim BrState As Boolean = _IxWorker.UserVorhanden(Username, Archivename)
             Return BrState
         Catch ex As Exception
-            ' Any exception is reported as False, so a connection failure looks the same as a
-            ' missing user.
+            ' Any exception is logged and reported as False, so a connection failure looks the same
+            ' as a missing user to the caller.
+            log.Logschreiben(Environment.UserName & "$" & Environment.MachineName & "$" & ex.Message)
             Return False
         End Try
     End Function
@@ -106,7 +107,8 @@ Public Class velbenorHelper
 
             Return list
         Catch ex As Exception
-            ' A failure returns Nothing rather than an empty list.
+            ' A failure is logged and returns Nothing rather than an empty list.
+            log.Logschreiben(Environment.UserName & "$" & Environment.MachineName & "$" & ex.Message)
             Return Nothing
         End Try
     End Function
@@ -667,6 +669,7 @@ Public Class velbenorHelper
                 Dateipfad = String.Empty
             End If
             myDialogWindow = Nothing
+            saveFileDialog1.Dispose()
             Return Dateipfad
 
 
