@@ -6,12 +6,12 @@ Public Class EnumAdressScope
     <Flags()>
     Public Enum AdressScope
         ''' <summary>
-        ''' Values count up from 0 in declaration order, so NichtsGewaehlt is 0.
+        ''' NichtsGewaehlt is 0; the others are single bits, so they combine as flags.
         ''' </summary>
-        NichtsGewaehlt
-        AktuelleAdresse
-        RecherchierteAdressen
-        AdressHirachie
-        Einstellbar
+        NichtsGewaehlt = 0
+        AktuelleAdresse = 1
+        RecherchierteAdressen = 2
+        AdressHirachie = 4
+        Einstellbar = 8
     End Enum
 End Class

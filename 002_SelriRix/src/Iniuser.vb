@@ -72,8 +72,8 @@ Public Class IniUser
             Return String.Empty
         Catch ex As Exception
             ' Any failure, including in Crypt or DeCrypt, yields an empty string, the same as no
-            ' password. The log line carries no exception text.
-            log.Logschreiben(Environment.UserName + vbTab + System.Environment.MachineName + vbTab + MyBase.GetType().Name + vbTab + "Fehler beim Zugriff auf das Passwort")
+            ' password. The log line carries the exception text.
+            log.Logschreiben(Environment.UserName + vbTab + System.Environment.MachineName + vbTab + MyBase.GetType().Name + vbTab + "Fehler beim Zugriff auf das Passwort: " + ex.ToString())
             Return String.Empty
         End Try
     End Function

@@ -75,6 +75,7 @@ Public Class Scan
                     box.Height = 1160
                     box.Width = 1110
                     pdfDoc.CurrentPage.Body.AddImage(box)
+                    bitmap.Dispose()
                     bitmap = Nothing
                     box = Nothing
                 Next

@@ -185,23 +185,24 @@ Public Class SearchItemConf
                 End If
                 ' Encoding.Default matches the read in SearchInisInSearchItemsUmbauen, so umlauts
                 ' survive the round trip through ProviderSettings.
-                Dim iniwrite As New IO.StreamWriter(FileHelpers.LabelText, False, System.Text.Encoding.Default)
+                Using iniwrite As New IO.StreamWriter(FileHelpers.LabelText, False, System.Text.Encoding.Default)
 
-                ' Only text that already holds the INXSUCHENAME= key is written as is. Anything
-                ' else becomes one empty INXSUCHENAME= line, so "Cobra Suche 2" from
-                ' SearchItemSave ends up as that single line. A ProviderSettings of Nothing throws
-                ' here, and files written before it stay on disk.
-                If sitem.ProviderSettings.Contains("INXSUCHENAME=") Then
-                    iniwrite.Write(sitem.ProviderSettings)
-                    iniwrite.Flush()
-                    iniwrite.Close()
-                    iniwrite.Dispose()
-                Else
-                    iniwrite.WriteLine("INXSUCHENAME=")
-                    iniwrite.Flush()
-                    iniwrite.Close()
-                    iniwrite.Dispose()
-                End If
+                    ' Only text that already holds the INXSUCHENAME= key is written as is. Anything
+                    ' else becomes one empty INXSUCHENAME= line, so "Cobra Suche 2" from
+                    ' SearchItemSave ends up as that single line. A ProviderSettings of Nothing throws
+                    ' here, and files written before it stay on disk; Using closes this one.
+                    If sitem.ProviderSettings.Contains("INXSUCHENAME=") Then
+                        iniwrite.Write(sitem.ProviderSettings)
+                        iniwrite.Flush()
+                        iniwrite.Close()
+                        iniwrite.Dispose()
+                    Else
+                        iniwrite.WriteLine("INXSUCHENAME=")
+                        iniwrite.Flush()
+                        iniwrite.Close()
+                        iniwrite.Dispose()
+                    End If
+                End Using
                 System.GC.Collect()
             Next
 

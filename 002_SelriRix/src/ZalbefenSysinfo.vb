@@ -197,10 +197,11 @@ Public Class ZalbefenSysinfo
             tool.VerzeichnisAnlegen(CobraServerSystempfad)
 
             tool.VerzeichnisAnlegen(CobraServerBenutzerPfad)
-            Me.IniInxSettings = Me.CobraServerSystempfad & Me.CobraDatabaseName + ".ini"
-
+            ' The log path is set first, as the settings container is created with it.
             Me.SystemLogfad = Me.CobraServerSystempfad & "Logging\"
             tool.VerzeichnisAnlegen(Me.SystemLogfad)
+            Me.IniInxSettings = Me.CobraServerSystempfad & Me.CobraDatabaseName + ".ini"
+
             Me.InoxsionUserAnmeldeDatei = Me.CobraServerSystempfad & "cinox_users.csv"
             Me.IniInxWebserver = Me.CobraServerSystempfad & "Webserver.Ini"
 
@@ -294,7 +295,7 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
     ''' <summary>
     ''' The read direction copies the ProviderSettings application setting into the INI file. The
     ''' write direction copies the INI file back into that setting. Exceptions are swallowed and give
-    ''' False.
+    ''' False; the file is closed in either case.
     ''' </summary>
     Public Function ProviderSettingsLesenSchreiben(ReadWrite As IniEnum.ConfigReadWrite) As Boolean
         Dim returnValue As Boolean = False
@@ -322,12 +323,14 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
                         SettingsFileStream = New IO.FileStream(Me.IniInxSettings, IO.FileMode.OpenOrCreate,
          IO.FileAccess.Write)
                         SettingsStreamWriter = New IO.StreamWriter(SettingsFileStream, encoding)
-                        SettingsStreamWriter.Write(Configuration2.FileHelpers.DmsSettings.ProviderSettings)
-                        SettingsStreamWriter.Flush()
+                        Using SettingsStreamWriter
+                            SettingsStreamWriter.Write(Configuration2.FileHelpers.DmsSettings.ProviderSettings)
+                            SettingsStreamWriter.Flush()
 
-                        SettingsStreamWriter.Close()
+                            SettingsStreamWriter.Close()
 
-                        SettingsStreamWriter.Dispose()
+                            SettingsStreamWriter.Dispose()
+                        End Using
 
 
                     End If
@@ -337,23 +340,26 @@ MessageBoxButtons.OK, MessageBoxIcon.Error)
                     SettingsFileStream = New IO.FileStream(Me.IniInxSettings, IO.FileMode.OpenOrCreate,
          IO.FileAccess.Write)
                     SettingsStreamWriter = New IO.StreamWriter(SettingsFileStream, encoding)
-                    SettingsStreamWriter.WriteLine("[Common]")
+                    Using SettingsStreamWriter
+                        SettingsStreamWriter.WriteLine("[Common]")
 
-                    SettingsStreamWriter.Flush()
+                        SettingsStreamWriter.Flush()
 
-                    SettingsStreamWriter.Close()
+                        SettingsStreamWriter.Close()
 
-                    SettingsStreamWriter.Dispose()
+                        SettingsStreamWriter.Dispose()
+                    End Using
                     returnValue = True
                 End If
             End If
 
             If ReadWrite = SelriRix.IniEnum.ConfigReadWrite.write Then
                 If (System.IO.File.Exists(Me.IniInxSettings)) Then
-                    Dim sw As New System.IO.StreamReader(Me.IniInxSettings, System.Text.Encoding.Default)
-                    Dim ProviderSettingsString As String = sw.ReadToEnd()
-                    sw.Close()
-                    Configuration2.FileHelpers.DmsSettings.ProviderSettings = ProviderSettingsString
+                    Using sw As New System.IO.StreamReader(Me.IniInxSettings, System.Text.Encoding.Default)
+                        Dim ProviderSettingsString As String = sw.ReadToEnd()
+                        sw.Close()
+                        Configuration2.FileHelpers.DmsSettings.ProviderSettings = ProviderSettingsString
+                    End Using
                     returnValue = True
                 Else
                     ' Without the INI file, the stored settings are left untouched.

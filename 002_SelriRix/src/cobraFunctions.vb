@@ -95,11 +95,11 @@ Public Class cobraFunctions
 
     Public Sub SettingsSchreiben(ByVal WerteString As String)
         Try
-            ' Any exception is ignored, so the caller cannot tell whether the value was stored.
+            ' A failure is shown to the user, as the other members here do.
             Configuration2.FileHelpers.DmsSettings.ProviderSettings = WerteString
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -483,10 +483,11 @@ Public Class frmWizDokKlass
                     Dim valuestr As String = String.Empty
                     Dim splitstr() As String
 
-                    ' Each stored entry must contain the separator, or splitstr(1) throws and the
-                    ' catch below ends the restore for all remaining rows. This split uses only
-                    ' the first character of Separator, while the save joins with the full string.
+                    ' An entry without the separator is skipped, so the remaining rows are still
+                    ' restored. This split uses only the first character of Separator, while the
+                    ' save joins with the full string.
                     splitstr = str.Split(CChar(Me.SysInfo.Separator))
+                    If splitstr.Length < 2 Then Continue For
                     If (Not splitstr(1).StartsWith(Me.SysInfo.KeywordPrefix)) Then
                         ' Stored values without the prefix are split at the period again and
                         ' converted for display before they are compared with the combo items.

@@ -240,7 +240,7 @@ Public Class velbenorHelper
                             If IdentifierList.Count > 0 Then
 
 
-                                Dim Velbenorsearchitem As String = CreateVelbenorSearchString(IdentifierList, _IniSettings.GetSetDokfeld(_IniSearch.CobraDokTabelleReal, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, ""), _IniSettings.GetSetDokfeld(_IniSearch.CobraDokTabelleReal, IniEnum.DocKey.IDENTIFIERFELD, IniEnum.eGetSetMode.GetMode, ""), FromDate, ToDate)
+                                Dim Velbenorsearchitem As String = CreateVelbenorSearchString(IdentifierList, _IniSettings.GetSetDokfeld(_IniSearch.CobraDokTabelleReal, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, ""), _IniSettings.GetSetDokfeld(_IniSearch.CobraDokTabelleReal, IniEnum.DocKey.IDENTIFIERFELD, IniEnum.eGetSetMode.GetMode, ""), FromDate, ToDate, _IniSearch.DATUMSFELD)
 
                                 Dim InxDokFeldList As List(Of DrataNo.DrataNo.InxWorker.DocumentsExt)
                                 ' Identifier matches always use ILIKE, regardless of
@@ -310,13 +310,18 @@ Public Class velbenorHelper
         Next
         Return _liste
     End Function
-    Private Function CreateVelbenorSearchString(IdentifierList As List(Of String), DokumentenKlasse As String, IdentifierFeld As String, FromDate As Date, ToDate As Date) As String
+    Private Function CreateVelbenorSearchString(IdentifierList As List(Of String), DokumentenKlasse As String, IdentifierFeld As String, FromDate As Date, ToDate As Date, Datumsfeld As String) As String
         Dim _SearchString As String = String.Empty
         If (Not IdentifierList Is Nothing) Then
             If (IdentifierList.Count > 0) Then
                 For Each IdString As String In IdentifierList
                     _SearchString = _SearchString & "DK:" & DokumentenKlasse & "#" & IdentifierFeld & _ZalbefenSysInfo.Separator & IdString & _ZalbefenSysInfo.Separator
                 Next
+                ' With a date field, the range from FromDate to ToDate bounds it as in
+                ' CreateFilterSearchString; this term has no trailing Separator.
+                If Datumsfeld <> String.Empty Then
+                    _SearchString = _SearchString & "DK:" & DokumentenKlasse & "#" & Datumsfeld & _ZalbefenSysInfo.Separator & "IGT:" & FromDate.ToString("dd") & "#" & FromDate.ToString("MM") & "#" & FromDate.ToString("yyyy") & "=" & "IST:" & ToDate.ToString("dd") & "#" & ToDate.ToString("MM") & "#" & ToDate.ToString("yyyy")
+                End If
 
                 ' Removing one character assumes Separator is a single character. For IDs A and B,
                 ' class K, field F and Separator ";", the result is "DK:K#F;A;DK:K#F;B".
