@@ -1,7 +1,3 @@
-Imports System.Runtime.InteropServices
-Imports System.Security.AccessControl
-Imports System.Security.Principal
-
 #Region "Dienste Tools"
 ''' <summary>
 ''' Hilfsfunktionen zum Prüfen, Auflisten, Starten und Stoppen von Windows-Diensten
@@ -10,26 +6,19 @@ Imports System.Security.Principal
 ''' 2011-04-25 Created
 ''' </history>
 Public Class DiensteTools
-    Sub New()
-    End Sub
     ''' <summary>
     ''' ueberprueft das es den Dienst tatsächlich gibt. Der Test ueberprueft den eingetragenen
     ''' Dienstnamen
     ''' </summary>
-    ''' <param name="DienstDisplayName">Name des Dienstes</param>
+    ''' <param name="DienstName">Name des Dienstes</param>
     ''' <returns>True, wenn der Dienst vorhanden ist</returns>
     ''' <remarks>Testet ob der Dienst vorhanden ist</remarks>
-    Public Function DienstVorhanden(DienstDisplayName As String) As Boolean
+    Public Function DienstVorhanden(DienstName As String) As Boolean
 
-        Dim dienst As System.ServiceProcess.ServiceController
-
-        Dim DiensteListe() As System.ServiceProcess.ServiceController
-        DiensteListe = System.ServiceProcess.ServiceController.GetServices()
-
-        For Each dienst In DiensteListe
+        For Each dienst As System.ServiceProcess.ServiceController In System.ServiceProcess.ServiceController.GetServices()
             ' Compares against the service name only, not the display name, and ignores case; a
             ' Nothing argument throws here and is not caught in this method.
-            If dienst.ServiceName.ToLower = DienstDisplayName.ToLower Then Return True
+            If dienst.ServiceName.ToLower = DienstName.ToLower Then Return True
         Next
         ' Also the result when GetServices returns no services.
         Return False
@@ -38,12 +27,7 @@ Public Class DiensteTools
     Public Function ListeAllerDiensteServiceName() As List(Of String)
 
         Dim tempListe As New List(Of String)
-        Dim dienst As System.ServiceProcess.ServiceController
-
-        Dim DiensteListe() As System.ServiceProcess.ServiceController
-        DiensteListe = System.ServiceProcess.ServiceController.GetServices()
-
-        For Each dienst In DiensteListe
+        For Each dienst As System.ServiceProcess.ServiceController In System.ServiceProcess.ServiceController.GetServices()
             tempListe.Add(dienst.ServiceName)
         Next
 
@@ -53,12 +37,7 @@ Public Class DiensteTools
     Public Function ListeAllerDiensteDisplayName() As List(Of String)
 
         Dim tempListe As New List(Of String)
-        Dim dienst As System.ServiceProcess.ServiceController
-
-        Dim DiensteListe() As System.ServiceProcess.ServiceController
-        DiensteListe = System.ServiceProcess.ServiceController.GetServices()
-
-        For Each dienst In DiensteListe
+        For Each dienst As System.ServiceProcess.ServiceController In System.ServiceProcess.ServiceController.GetServices()
             ' These display names are not accepted by DienstVorhanden or DienstStartStop, which
             ' match service names.
             tempListe.Add(dienst.DisplayName)
@@ -70,14 +49,14 @@ Public Class DiensteTools
     ''' <summary>
     ''' Testet ob gebene Dienst Gestartet ist. Prüft den Servicenamen
     ''' </summary>
-    ''' <param name="DienstDisplayName">Name des Dienstes</param>
+    ''' <param name="DienstName">Name des Dienstes</param>
     ''' <returns>Wenn der Dienst läuft</returns>
     ''' <remarks>Überprüfen ob der Dienst läuft OK</remarks>
-    Public Function Dienstgestartet(DienstDisplayName As String) As Boolean
+    Public Function Dienstgestartet(DienstName As String) As Boolean
         Try
             ' An unknown name skips the block and the function returns the default False.
-            If DienstVorhanden(DienstDisplayName) Then
-                Using dienst As New System.ServiceProcess.ServiceController(DienstDisplayName)
+            If DienstVorhanden(DienstName) Then
+                Using dienst As New System.ServiceProcess.ServiceController(DienstName)
 
                     '' get the status of the service
                     If dienst.Status = ServiceProcess.ServiceControllerStatus.Running Then
@@ -94,11 +73,11 @@ Public Class DiensteTools
 
     End Function
     ''' <summary>
-    ''' Startet oder stoppt den Dinst. Setze Opertor auf True für Start und False für stopp
+    ''' Startet oder stoppt den Dienst. Setze StartService auf True für Start und False für stopp
     ''' </summary>
     ''' <param name="DienstName">Name des Dienstes</param>
     ''' <param name="StartService">True für Start, False für Stopp</param>
-    ''' <returns>True oder False. True wenn alles gut ist. False wenn es ein Problem gibt. Kein Feedback wenn Opertator mit true ist allerdings vorhandene Dienst läuft bereits. Oder wenn Stop und der Dienst ist bereits gestoppt.</returns>
+    ''' <returns>True oder False. True wenn alles gut ist. False wenn es ein Problem gibt. Kein Feedback wenn StartService True ist allerdings vorhandene Dienst läuft bereits. Oder wenn Stop und der Dienst ist bereits gestoppt.</returns>
     Public Function DienstStartStop(DienstName As String, StartService As Boolean) As Boolean
         ' Created outside the Try, so an exception from the constructor propagates instead of
         ' becoming False.
@@ -124,7 +103,6 @@ Public Class DiensteTools
                 ' Reached only when the service is already in the requested state; the function
                 ' then ends without a Return and yields the default False, the same result as for
                 ' a missing service.
-                dienst.Close()
             Else
                 Return False
             End If
