@@ -145,7 +145,7 @@ Partial Class FrmWizBerichtCobraSuche
 		'
 		'PicBoxWillkommen
 		'
-		Me.PicBoxWillkommen.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+		Me.PicBoxWillkommen.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
 		Me.PicBoxWillkommen.Location = New System.Drawing.Point(309, 310)
 		Me.PicBoxWillkommen.Name = "PicBoxWillkommen"
 		Me.PicBoxWillkommen.Size = New System.Drawing.Size(233, 60)
@@ -262,7 +262,7 @@ Partial Class FrmWizBerichtCobraSuche
 		'
 		'btRunter
 		'
-		Me.btRunter.Image = Global.ProjectResources.AppResources.ResourceBitmap01()
+		Me.btRunter.Image = Global.ProjectResources.AppResources.Logo_ClearCache()
 		Me.btRunter.Location = New System.Drawing.Point(476, 172)
 		Me.btRunter.Name = "btRunter"
 		Me.btRunter.Size = New System.Drawing.Size(36, 28)
@@ -271,7 +271,7 @@ Partial Class FrmWizBerichtCobraSuche
 		'
 		'btHoch
 		'
-		Me.btHoch.Image = Global.ProjectResources.AppResources.ResourceBitmap04()
+		Me.btHoch.Image = Global.ProjectResources.AppResources.Logo_Info()
 		Me.btHoch.Location = New System.Drawing.Point(477, 138)
 		Me.btHoch.Name = "btHoch"
 		Me.btHoch.Size = New System.Drawing.Size(36, 28)
@@ -291,7 +291,7 @@ Partial Class FrmWizBerichtCobraSuche
 		'
 		'btLinksRechts
 		'
-		Me.btLinksRechts.Image = Global.ProjectResources.AppResources.ResourceBitmap03()
+		Me.btLinksRechts.Image = Global.ProjectResources.AppResources.Logo_Gruppen_Bearbeiten()
 		Me.btLinksRechts.Location = New System.Drawing.Point(213, 138)
 		Me.btLinksRechts.Name = "btLinksRechts"
 		Me.btLinksRechts.Size = New System.Drawing.Size(36, 28)

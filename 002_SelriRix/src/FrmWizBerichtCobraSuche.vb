@@ -89,7 +89,7 @@ Public Class FrmWizBerichtCobraSuche
 	End Property
 
 	Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		Me.Icon = ProjectResources.AppResources.ResourceIcon()
+		Me.Icon = ProjectResources.AppResources.Logo()
 		Me.CenterToParent()
 		WizPageWillkommen.HasNextButton = True
 		WizPageWillkommen.HasPreviousButton = False
@@ -183,11 +183,11 @@ Public Class FrmWizBerichtCobraSuche
 			' missing.
 			If cmbArchiveDb.Text = "" Then
 				WizPageDbWaehlen.HasNextButton = False
-				Configuration2.FileHelpers.SetPictureWithLocation(PicArchivDb, ProjectResources.AppResources.ResourceBitmap06(), cmbArchiveDb.Location.Y + 2, cmbArchiveDb.Location.X + cmbArchiveDb.Size.Width + 2)
+				Configuration2.FileHelpers.SetPictureWithLocation(PicArchivDb, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), cmbArchiveDb.Location.Y + 2, cmbArchiveDb.Location.X + cmbArchiveDb.Size.Width + 2)
 			End If
 			If txtBezeichnung.Text = "" Then
 				WizPageDbWaehlen.HasNextButton = False
-				Configuration2.FileHelpers.SetPictureWithLocation(PicBezeichnung, ProjectResources.AppResources.ResourceBitmap06(), txtBezeichnung.Location.Y + 2, txtBezeichnung.Location.X + txtBezeichnung.Size.Width + 2)
+				Configuration2.FileHelpers.SetPictureWithLocation(PicBezeichnung, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), txtBezeichnung.Location.Y + 2, txtBezeichnung.Location.X + txtBezeichnung.Size.Width + 2)
 			End If
 		End If
 
@@ -201,7 +201,7 @@ Public Class FrmWizBerichtCobraSuche
 
 			' Without a document class there are no list fields to choose, so Next is withheld.
 			If cmbDokumentenklasse.Text = "" Then
-				Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap06(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
+				Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
 				WizPageSchlagwoerterWaehlen.HasNextButton = False
 			End If
 		End If
@@ -333,14 +333,14 @@ Public Class FrmWizBerichtCobraSuche
 		' The marker turns to OK only from two characters on, while the Next button below needs
 		' just one.
 		If txtBezeichnung.Text.Length > 1 Then
-			Configuration2.FileHelpers.SetPictureWithLocation(PicBezeichnung, ProjectResources.AppResources.ResourceBitmap08(), txtBezeichnung.Location.Y + 2, txtBezeichnung.Location.X + txtBezeichnung.Size.Width + 2)
+			Configuration2.FileHelpers.SetPictureWithLocation(PicBezeichnung, ProjectResources.AppResources.Logo_Provider(), txtBezeichnung.Location.Y + 2, txtBezeichnung.Location.X + txtBezeichnung.Size.Width + 2)
 		Else
-			Configuration2.FileHelpers.SetPictureWithLocation(PicBezeichnung, ProjectResources.AppResources.ResourceBitmap06(), txtBezeichnung.Location.Y + 2, txtBezeichnung.Location.X + txtBezeichnung.Size.Width + 2)
+			Configuration2.FileHelpers.SetPictureWithLocation(PicBezeichnung, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), txtBezeichnung.Location.Y + 2, txtBezeichnung.Location.X + txtBezeichnung.Size.Width + 2)
 		End If
 		If cmbArchiveDb.Text = "" Then
-			Configuration2.FileHelpers.SetPictureWithLocation(PicArchivDb, ProjectResources.AppResources.ResourceBitmap06(), cmbArchiveDb.Location.Y + 2, cmbArchiveDb.Location.X + cmbArchiveDb.Size.Width + 2)
+			Configuration2.FileHelpers.SetPictureWithLocation(PicArchivDb, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), cmbArchiveDb.Location.Y + 2, cmbArchiveDb.Location.X + cmbArchiveDb.Size.Width + 2)
 		Else
-			Configuration2.FileHelpers.SetPictureWithLocation(PicArchivDb, ProjectResources.AppResources.ResourceBitmap08(), cmbArchiveDb.Location.Y + 2, cmbArchiveDb.Location.X + cmbArchiveDb.Size.Width + 2)
+			Configuration2.FileHelpers.SetPictureWithLocation(PicArchivDb, ProjectResources.AppResources.Logo_Provider(), cmbArchiveDb.Location.Y + 2, cmbArchiveDb.Location.X + cmbArchiveDb.Size.Width + 2)
 		End If
 		If (txtBezeichnung.Text = "" Or cmbArchiveDb.Text = "") Then
 			WizPageDbWaehlen.HasNextButton = False
@@ -429,7 +429,7 @@ Public Class FrmWizBerichtCobraSuche
 	Private Sub cmbDokumentenklasse_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDokumentenklasse.SelectedIndexChanged
 		Me.Cursor = Cursors.WaitCursor
 		If cmbDokumentenklasse.Text = "" Then
-			Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap06(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
+			Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
 			WizPageSchlagwoerterWaehlen.HasNextButton = False
 			' Both lists are emptied on every class change so fields of different classes never
 			' mix.
@@ -439,7 +439,7 @@ Public Class FrmWizBerichtCobraSuche
 			btRechtsLinks.Enabled = False
 		Else
 			WizPageSchlagwoerterWaehlen.HasNextButton = True
-			Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap08(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
+			Configuration2.FileHelpers.SetPictureWithLocation(PicDokKlasse, ProjectResources.AppResources.Logo_Provider(), cmbDokumentenklasse.Location.Y + 2, cmbDokumentenklasse.Location.X + cmbDokumentenklasse.Size.Width + 2)
 			' The lists are cleared before SchlagwortFeldwahl refills them, because it only adds
 			' items.
 			lstAlleSchlagwoerter.Items.Clear()

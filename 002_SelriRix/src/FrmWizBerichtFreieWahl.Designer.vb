@@ -152,7 +152,7 @@ Partial Class FrmWizBerichtFreieWahl
         '
         'PicBoxWillkommen
         '
-        Me.PicBoxWillkommen.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PicBoxWillkommen.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PicBoxWillkommen.Location = New System.Drawing.Point(309, 310)
         Me.PicBoxWillkommen.Name = "PicBoxWillkommen"
         Me.PicBoxWillkommen.Size = New System.Drawing.Size(233, 60)
@@ -269,7 +269,7 @@ Partial Class FrmWizBerichtFreieWahl
         '
         'btRunter
         '
-        Me.btRunter.Image = Global.ProjectResources.AppResources.ResourceBitmap01()
+        Me.btRunter.Image = Global.ProjectResources.AppResources.Logo_ClearCache()
         Me.btRunter.Location = New System.Drawing.Point(476, 172)
         Me.btRunter.Name = "btRunter"
         Me.btRunter.Size = New System.Drawing.Size(36, 28)
@@ -278,7 +278,7 @@ Partial Class FrmWizBerichtFreieWahl
         '
         'btHoch
         '
-        Me.btHoch.Image = Global.ProjectResources.AppResources.ResourceBitmap04()
+        Me.btHoch.Image = Global.ProjectResources.AppResources.Logo_Info()
         Me.btHoch.Location = New System.Drawing.Point(477, 138)
         Me.btHoch.Name = "btHoch"
         Me.btHoch.Size = New System.Drawing.Size(36, 28)
@@ -298,7 +298,7 @@ Partial Class FrmWizBerichtFreieWahl
         '
         'btLinksRechts
         '
-        Me.btLinksRechts.Image = Global.ProjectResources.AppResources.ResourceBitmap03()
+        Me.btLinksRechts.Image = Global.ProjectResources.AppResources.Logo_Gruppen_Bearbeiten()
         Me.btLinksRechts.Location = New System.Drawing.Point(213, 138)
         Me.btLinksRechts.Name = "btLinksRechts"
         Me.btLinksRechts.Size = New System.Drawing.Size(36, 28)

@@ -55,7 +55,7 @@ Public Class FrmWizBerichtFreieWahl
 #Region "FormEvents"
 
     Private Sub FrmWizBerichtFreieWahl_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Icon = Global.ProjectResources.AppResources.ResourceIcon()
+        Icon = Global.ProjectResources.AppResources.Logo()
         ' Wizard control's position
         Me.CenterToParent()
 
@@ -179,12 +179,12 @@ Public Class FrmWizBerichtFreieWahl
             ' 302, that is 194 and 522, just right of the box.
             If cmbArchiveDb.Text = "" Then
                 WizPageDbWaehlen.HasNextButton = False
-                Configuration2.FileHelpers.SetPictureWithLocation(Me.PicArchivDb, Global.ProjectResources.AppResources.ResourceBitmap06(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
+                Configuration2.FileHelpers.SetPictureWithLocation(Me.PicArchivDb, Global.ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
             End If
 
             If txtBezeichnung.Text = "" Then
                 WizPageDbWaehlen.HasNextButton = False
-                Configuration2.FileHelpers.SetPictureWithLocation(Me.PicBezeichnung, Global.ProjectResources.AppResources.ResourceBitmap06(), Me.txtBezeichnung.Location.Y + 2, Me.txtBezeichnung.Location.X + Me.txtBezeichnung.Size.Width + 2)
+                Configuration2.FileHelpers.SetPictureWithLocation(Me.PicBezeichnung, Global.ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.txtBezeichnung.Location.Y + 2, Me.txtBezeichnung.Location.X + Me.txtBezeichnung.Size.Width + 2)
             End If
 
         End If
@@ -199,7 +199,7 @@ Public Class FrmWizBerichtFreieWahl
             WizPageSchlagwoerterWaehlen.HasPreviousButton = True
             WizPageSchlagwoerterWaehlen.HasCancelButton = True
             If cmbDokumentenklasse.Text = "" Then
-                Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.ResourceBitmap06(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
+                Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
                 WizPageSchlagwoerterWaehlen.HasNextButton = False
             End If
 
@@ -370,15 +370,15 @@ Public Class FrmWizBerichtFreieWahl
 
         ' The marker needs more than one character, but Next only needs a non-empty name.
         If txtBezeichnung.Text.Length > 1 Then
-            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicBezeichnung, Global.ProjectResources.AppResources.ResourceBitmap08(), Me.txtBezeichnung.Location.Y + 2, Me.txtBezeichnung.Location.X + Me.txtBezeichnung.Size.Width + 2)
+            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicBezeichnung, Global.ProjectResources.AppResources.Logo_Provider(), Me.txtBezeichnung.Location.Y + 2, Me.txtBezeichnung.Location.X + Me.txtBezeichnung.Size.Width + 2)
         Else
-            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicBezeichnung, Global.ProjectResources.AppResources.ResourceBitmap06(), Me.txtBezeichnung.Location.Y + 2, Me.txtBezeichnung.Location.X + Me.txtBezeichnung.Size.Width + 2)
+            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicBezeichnung, Global.ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.txtBezeichnung.Location.Y + 2, Me.txtBezeichnung.Location.X + Me.txtBezeichnung.Size.Width + 2)
         End If
 
         If Me.cmbArchiveDb.Text = "" Then
-            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicArchivDb, Global.ProjectResources.AppResources.ResourceBitmap06(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
+            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicArchivDb, Global.ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
         Else
-            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicArchivDb, Global.ProjectResources.AppResources.ResourceBitmap08(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
+            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicArchivDb, Global.ProjectResources.AppResources.Logo_Provider(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
         End If
 
         If txtBezeichnung.Text = "" Or Me.cmbArchiveDb.Text = "" Then
@@ -444,7 +444,7 @@ Public Class FrmWizBerichtFreieWahl
 
         'Bestück die Suchfelder
         If cmbDokumentenklasse.Text = "" Then
-            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.ResourceBitmap06(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
+            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
             WizPageSchlagwoerterWaehlen.HasNextButton = False
             lstAlleSchlagwoerter.Items.Clear()
             Me.lstgewaehlteSchlagwoerter.Items.Clear()
@@ -455,7 +455,7 @@ Public Class FrmWizBerichtFreieWahl
         Else
 
             WizPageSchlagwoerterWaehlen.HasNextButton = True
-            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.ResourceBitmap08(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
+            Configuration2.FileHelpers.SetPictureWithLocation(Me.PicDokKlasse, Global.ProjectResources.AppResources.Logo_Provider(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
             lstAlleSchlagwoerter.Items.Clear()
             Me.lstgewaehlteSchlagwoerter.Items.Clear()
             ' This only fills the lists; no file is written here.

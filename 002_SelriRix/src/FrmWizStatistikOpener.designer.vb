@@ -42,7 +42,7 @@ Partial Class FrmWizStatistikOpener
         '
         'PictureBox3
         '
-        Me.PictureBox3.Image = CType(Global.ProjectResources.AppResources.ResourceBitmap11(), System.Drawing.Image)
+        Me.PictureBox3.Image = CType(Global.ProjectResources.AppResources.Logo32_Zugriffsrechte(), System.Drawing.Image)
         Me.PictureBox3.Location = New System.Drawing.Point(2, 140)
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(156, 47)

@@ -9,7 +9,7 @@ Public Class FrmWizStatistikOpener
 
     Private Sub GenerateReport_Load(o As Object, s As EventArgs) Handles Me.Load
         CenterToParent()
-        Icon = Global.ProjectResources.AppResources.ResourceIcon()
+        Icon = Global.ProjectResources.AppResources.Logo()
     End Sub
 
     Private Sub btSpeichern_Click(o As Object, s As EventArgs) Handles btSpeichern.Click

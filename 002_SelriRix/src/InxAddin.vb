@@ -222,7 +222,7 @@ Public Class InxAddin
                 ' (1921 - 600) / 2 = 660.5 also gives 660.
                 .Left = CInt(Math.Round((screenBounds.Width - win.Width) / 2, 0))
                 .Top = CInt(Math.Round((screenBounds.Height - win.Height) / 2, 0))
-                .Icon = ProjectResources.AppResources.ResourceIcon()
+                .Icon = ProjectResources.AppResources.Logo()
                 .ShowDialog()
             End With
 
@@ -479,7 +479,7 @@ Public Class InxAddin
         With configForm
             .MaximizeBox = False
             .MinimizeBox = False
-            .Icon = ProjectResources.AppResources.ResourceIcon()
+            .Icon = ProjectResources.AppResources.Logo()
             .FormBorderStyle = FormBorderStyle.FixedDialog
             .Left = CInt(Math.Round((screenBounds.Width - configForm.Width) / 2, 0))
             .Top = CInt(Math.Round((screenBounds.Height - configForm.Height) / 2, 0))
@@ -588,7 +588,7 @@ Public Class InxAddin
         With miOpen
             .Caption = "Dokument anzeigen"
             .Name = CByte(1)
-            .Image = CType(ProjectResources.AppResources.ResourceBitmap19(), Image)
+            .Image = CType(ProjectResources.AppResources.Velbenor_Banner(), Image)
             .BeginSeperator = True
             .Tooltip = "Dokument anzeigen"
         End With
@@ -597,7 +597,7 @@ Public Class InxAddin
         With miSaveAs
             .Caption = "speichern unter"
             .Name = CByte(2)
-            .Image = CType(ProjectResources.AppResources.ResourceBitmap19(), Image)
+            .Image = CType(ProjectResources.AppResources.Velbenor_Banner(), Image)
             .BeginSeperator = True
             .Tooltip = "Dokument speichern unter"
         End With
@@ -606,7 +606,7 @@ Public Class InxAddin
         With miSendAs
             .Caption = "Dokument versenden"
             .Name = CByte(3)
-            .Image = CType(ProjectResources.AppResources.ResourceBitmap19(), Image)
+            .Image = CType(ProjectResources.AppResources.Velbenor_Banner(), Image)
             .BeginSeperator = True
             .Tooltip = "Dokument versenden"
         End With

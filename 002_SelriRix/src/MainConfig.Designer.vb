@@ -146,7 +146,7 @@ Partial Class MainConfig
         '
         'PicHelp
         '
-        Me.PicHelp.Image = Global.ProjectResources.AppResources.ResourceBitmap27()
+        Me.PicHelp.Image = Global.ProjectResources.AppResources.Logo_Bold()
         Me.PicHelp.Location = New System.Drawing.Point(640, 3)
         Me.PicHelp.Name = "PicHelp"
         Me.PicHelp.Size = New System.Drawing.Size(18, 20)
@@ -165,7 +165,7 @@ Partial Class MainConfig
         '
         'PictureBox4
         '
-        Me.PictureBox4.Image = Global.ProjectResources.AppResources.ResourceBitmap25()
+        Me.PictureBox4.Image = Global.ProjectResources.AppResources.Logo_ArrowUp()
         Me.PictureBox4.Location = New System.Drawing.Point(275, 39)
         Me.PictureBox4.Name = "PictureBox4"
         Me.PictureBox4.Size = New System.Drawing.Size(380, 265)
@@ -222,7 +222,7 @@ Partial Class MainConfig
         '
         'PictureBox3
         '
-        Me.PictureBox3.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PictureBox3.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PictureBox3.Location = New System.Drawing.Point(422, 325)
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(236, 64)
@@ -247,7 +247,7 @@ Partial Class MainConfig
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PictureBox1.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PictureBox1.Location = New System.Drawing.Point(422, 325)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(236, 64)
@@ -337,7 +337,7 @@ Partial Class MainConfig
         '
         'PictureBox2
         '
-        Me.PictureBox2.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PictureBox2.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PictureBox2.Location = New System.Drawing.Point(422, 325)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(236, 64)
@@ -412,7 +412,7 @@ Partial Class MainConfig
         '
         'PictureBox6
         '
-        Me.PictureBox6.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PictureBox6.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PictureBox6.Location = New System.Drawing.Point(423, 325)
         Me.PictureBox6.Name = "PictureBox6"
         Me.PictureBox6.Size = New System.Drawing.Size(236, 64)
@@ -579,7 +579,7 @@ Partial Class MainConfig
         'PicBoxVelbenor
         '
         Me.PicBoxVelbenor.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PicBoxVelbenor.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PicBoxVelbenor.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PicBoxVelbenor.Location = New System.Drawing.Point(186, 321)
         Me.PicBoxVelbenor.Name = "PicBoxVelbenor"
         Me.PicBoxVelbenor.Size = New System.Drawing.Size(358, 81)
@@ -590,8 +590,8 @@ Partial Class MainConfig
         'PicZALBEFENLogo
         '
         Me.PicZALBEFENLogo.ErrorImage = Nothing
-        Me.PicZALBEFENLogo.Image = Global.ProjectResources.AppResources.ResourceBitmap05()
-        Me.PicZALBEFENLogo.InitialImage = Global.ProjectResources.AppResources.ResourceBitmap05()
+        Me.PicZALBEFENLogo.Image = Global.ProjectResources.AppResources.MultipageTiffSplitter_Logo()
+        Me.PicZALBEFENLogo.InitialImage = Global.ProjectResources.AppResources.MultipageTiffSplitter_Logo()
         Me.PicZALBEFENLogo.Location = New System.Drawing.Point(3, 321)
         Me.PicZALBEFENLogo.Name = "PicZALBEFENLogo"
         Me.PicZALBEFENLogo.Size = New System.Drawing.Size(177, 81)

@@ -322,7 +322,7 @@ Public Class MainConfig
             .MaximizeBox = False
             .MinimizeBox = False
             .FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
-            .Icon = Global.ProjectResources.AppResources.ResourceIcon()
+            .Icon = Global.ProjectResources.AppResources.Logo()
             ' Centres the wizard on the screen returned for it. Example: a width of 1920 and a
             ' wizard 800 wide gives Left 560. Convert.ToInt32 rounds half to even, so 560.5 also
             ' becomes 560.
@@ -347,7 +347,7 @@ Public Class MainConfig
             .MaximizeBox = False
             .MinimizeBox = False
             .FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
-            .Icon = Global.ProjectResources.AppResources.ResourceIcon()
+            .Icon = Global.ProjectResources.AppResources.Logo()
             .Left = Convert.ToInt32((bounds.Width - .Width) / 2)
             .Top = Convert.ToInt32((bounds.Height - .Height) / 2)
             .ShowDialog()
@@ -443,7 +443,7 @@ Public Class MainConfig
             .MinimizeBox = False
             .Left = Convert.ToInt32((bounds.Width - .Width) / 2)
             .Top = Convert.ToInt32((bounds.Height - .Height) / 2)
-            .Icon = Global.ProjectResources.AppResources.ResourceIcon()
+            .Icon = Global.ProjectResources.AppResources.Logo()
             .ShowDialog()
         End With
 

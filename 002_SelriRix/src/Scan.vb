@@ -108,7 +108,7 @@ Public Class Scan
     Private Sub Scan_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = "Zentabex - Scann"
         Me.CenterToParent()
-        Me.Icon = ProjectResources.AppResources.ResourceIcon()
+        Me.Icon = ProjectResources.AppResources.Logo()
     End Sub
 
 End Class

@@ -126,7 +126,7 @@ Partial Class Useranmeldung
         '
         'PictureBox3
         '
-        Me.PictureBox3.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PictureBox3.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PictureBox3.Location = New System.Drawing.Point(0, 186)
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(156, 47)
@@ -187,7 +187,7 @@ Partial Class Useranmeldung
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = Global.ProjectResources.AppResources.ResourceBitmap11()
+        Me.PictureBox1.Image = Global.ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PictureBox1.Location = New System.Drawing.Point(0, 186)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(156, 47)

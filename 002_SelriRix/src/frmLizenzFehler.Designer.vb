@@ -32,7 +32,7 @@ Partial Class frmLizenzFehler
         '
         'PictureBox3
         '
-        Me.PictureBox3.Image = CType(ProjectResources.AppResources.ResourceBitmap11(), System.Drawing.Image)
+        Me.PictureBox3.Image = CType(ProjectResources.AppResources.Logo32_Zugriffsrechte(), System.Drawing.Image)
         Me.PictureBox3.Location = New System.Drawing.Point(293, 128)
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(172, 53)

@@ -11,7 +11,7 @@ Public Class frmLizenzFehler
 	End Property
 
 	Private Sub frmLizenzFehler_Load(ByVal o As Object, ByVal s As EventArgs) Handles Me.Load
-		Me.Icon = ProjectResources.AppResources.ResourceIcon()
+		Me.Icon = ProjectResources.AppResources.Logo()
 		lblTitel.Text = "Lizenzfehler"
 		lblTitel.Font = New System.Drawing.Font("Microsoft Sans Serif", 14, FontStyle.Bold)
 		' If LizenzMeldung was never set, the message simply ends after the colon.

@@ -98,7 +98,7 @@ Partial Class frmWizDokKlass
         '
         'PictureBox2
         '
-        Me.PictureBox2.Image = ProjectResources.AppResources.ResourceBitmap26()
+        Me.PictureBox2.Image = ProjectResources.AppResources.Logo_Back()
         Me.PictureBox2.Location = New System.Drawing.Point(0, 0)
         Me.PictureBox2.Name = "PictureBox2"
         Me.PictureBox2.Size = New System.Drawing.Size(165, 336)
@@ -149,7 +149,7 @@ Partial Class frmWizDokKlass
         '
         'PictureBox4
         '
-        Me.PictureBox4.Image = ProjectResources.AppResources.ResourceBitmap26()
+        Me.PictureBox4.Image = ProjectResources.AppResources.Logo_Back()
         Me.PictureBox4.Location = New System.Drawing.Point(1, 0)
         Me.PictureBox4.Name = "PictureBox4"
         Me.PictureBox4.Size = New System.Drawing.Size(165, 336)
@@ -158,7 +158,7 @@ Partial Class frmWizDokKlass
         '
         'PicBoxWillkommen
         '
-        Me.PicBoxWillkommen.Image = ProjectResources.AppResources.ResourceBitmap11()
+        Me.PicBoxWillkommen.Image = ProjectResources.AppResources.Logo32_Zugriffsrechte()
         Me.PicBoxWillkommen.Location = New System.Drawing.Point(283, 266)
         Me.PicBoxWillkommen.Name = "PicBoxWillkommen"
         Me.PicBoxWillkommen.Size = New System.Drawing.Size(233, 60)
@@ -186,7 +186,7 @@ Partial Class frmWizDokKlass
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = ProjectResources.AppResources.ResourceBitmap26()
+        Me.PictureBox1.Image = ProjectResources.AppResources.Logo_Back()
         Me.PictureBox1.Location = New System.Drawing.Point(0, 0)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(165, 336)
@@ -275,7 +275,7 @@ Partial Class frmWizDokKlass
         '
         'PictureBox3
         '
-        Me.PictureBox3.Image = ProjectResources.AppResources.ResourceBitmap26()
+        Me.PictureBox3.Image = ProjectResources.AppResources.Logo_Back()
         Me.PictureBox3.Location = New System.Drawing.Point(0, 0)
         Me.PictureBox3.Name = "PictureBox3"
         Me.PictureBox3.Size = New System.Drawing.Size(165, 336)

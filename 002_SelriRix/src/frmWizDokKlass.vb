@@ -36,7 +36,7 @@ Public Class frmWizDokKlass
 #Region "EventHandler"
 
     Private Sub Form_Ladevorgang(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Icon = ProjectResources.AppResources.ResourceIcon()
+        Me.Icon = ProjectResources.AppResources.Logo()
         CenterToParent()
         'Die Platzhalter int komplett und double für Bezeichnung des ausgewählten Dokuments (Int) und Felds (Double)
         Dim FeldArray() As String
@@ -98,7 +98,7 @@ Public Class frmWizDokKlass
             'Abfrage zum setzen der Error pics
             If Me.cmbArchiveDb.Text = "" Then
                 WizPageDBWaehlen.HasNextButton = False
-                setPic(PicArchivDb, ProjectResources.AppResources.ResourceBitmap06(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
+                setPic(PicArchivDb, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
             End If
         End If
         If Page Is WizPageDokKlasseWaehlen Then
@@ -107,7 +107,7 @@ Public Class frmWizDokKlass
             WizPageDokKlasseWaehlen.HasPreviousButton = True
             WizPageDokKlasseWaehlen.HasCancelButton = True
             If Me.cmbDokumentenklasse.Text = "" Then
-                setPic(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap06(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
+                setPic(PicDokKlasse, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
                 WizPageDokKlasseWaehlen.HasNextButton = False
             End If
         End If
@@ -117,7 +117,7 @@ Public Class frmWizDokKlass
             WizPageIdentifierWaehlen.HasPreviousButton = True
             WizPageIdentifierWaehlen.HasCancelButton = True
             If Me.cmbIdentifierWaehlen.Text = "" Then
-                setPic(PicIdentifier, ProjectResources.AppResources.ResourceBitmap06(), Me.cmbIdentifierWaehlen.Location.Y + 2, Me.cmbIdentifierWaehlen.Location.X + Me.cmbIdentifierWaehlen.Size.Width + 2)
+                setPic(PicIdentifier, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbIdentifierWaehlen.Location.Y + 2, Me.cmbIdentifierWaehlen.Location.X + Me.cmbIdentifierWaehlen.Size.Width + 2)
                 WizPageIdentifierWaehlen.HasNextButton = False
             End If
         End If
@@ -360,11 +360,11 @@ Public Class frmWizDokKlass
         ' warning image and disables Next.
         Me.Cursor = Cursors.WaitCursor
         If Me.cmbArchiveDb.Text = "" Then
-            setPic(PicArchivDb, ProjectResources.AppResources.ResourceBitmap06(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
+            setPic(PicArchivDb, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
             Me.WizPageDBWaehlen.HasNextButton = False
         Else
             Me.WizPageDBWaehlen.HasNextButton = True
-            setPic(PicArchivDb, ProjectResources.AppResources.ResourceBitmap08(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
+            setPic(PicArchivDb, ProjectResources.AppResources.Logo_Provider(), Me.cmbArchiveDb.Location.Y + 2, Me.cmbArchiveDb.Location.X + Me.cmbArchiveDb.Size.Width + 2)
             LeseDokumnentenklassen()
         End If
         Me.Cursor = Cursors.Default
@@ -374,10 +374,10 @@ Public Class frmWizDokKlass
         Me.Cursor = Cursors.WaitCursor
         If Me.cmbDokumentenklasse.Text = "" Then
             Me.WizPageDokKlasseWaehlen.HasNextButton = False
-            setPic(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap06(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
+            setPic(PicDokKlasse, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
         Else
             Me.WizPageDokKlasseWaehlen.HasNextButton = True
-            setPic(PicDokKlasse, ProjectResources.AppResources.ResourceBitmap08(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
+            setPic(PicDokKlasse, ProjectResources.AppResources.Logo_Provider(), Me.cmbDokumentenklasse.Location.Y + 2, Me.cmbDokumentenklasse.Location.X + Me.cmbDokumentenklasse.Size.Width + 2)
             DokIdentifierLesen()
         End If
         Me.Cursor = Cursors.Default
@@ -388,10 +388,10 @@ Public Class frmWizDokKlass
         Me.Cursor = Cursors.WaitCursor
         If Me.cmbIdentifierWaehlen.Text = "" Then
             Me.WizPageIdentifierWaehlen.HasNextButton = False
-            setPic(PicIdentifier, ProjectResources.AppResources.ResourceBitmap06(), Me.cmbIdentifierWaehlen.Location.Y + 2, Me.cmbIdentifierWaehlen.Location.X + Me.cmbIdentifierWaehlen.Size.Width + 2)
+            setPic(PicIdentifier, ProjectResources.AppResources.Logo_Neuen_Gruppen_Namen_Eingeben(), Me.cmbIdentifierWaehlen.Location.Y + 2, Me.cmbIdentifierWaehlen.Location.X + Me.cmbIdentifierWaehlen.Size.Width + 2)
         Else
             Me.WizPageIdentifierWaehlen.HasNextButton = True
-            setPic(PicIdentifier, ProjectResources.AppResources.ResourceBitmap08(), Me.cmbIdentifierWaehlen.Location.Y + 2, Me.cmbIdentifierWaehlen.Location.X + Me.cmbIdentifierWaehlen.Size.Width + 2)
+            setPic(PicIdentifier, ProjectResources.AppResources.Logo_Provider(), Me.cmbIdentifierWaehlen.Location.Y + 2, Me.cmbIdentifierWaehlen.Location.X + Me.cmbIdentifierWaehlen.Size.Width + 2)
             CobracmbBefuellen()
         End If
         Me.Cursor = Cursors.Default

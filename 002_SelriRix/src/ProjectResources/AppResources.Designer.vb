@@ -48,7 +48,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Icon ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceIcon() As System.Drawing.Icon
+        Friend ReadOnly Property Logo() As System.Drawing.Icon
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo", resourceCulture)
                 Return CType(obj, System.Drawing.Icon)
@@ -58,7 +58,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap01() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_ClearCache() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_ClearCache", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -68,7 +68,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap02() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Einstellungen() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Einstellungen", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -78,7 +78,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap03() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Gruppen_Bearbeiten() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Gruppen_Bearbeiten", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -88,7 +88,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap04() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Info() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Info", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -98,7 +98,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap05() As System.Drawing.Bitmap
+        Friend ReadOnly Property MultipageTiffSplitter_Logo() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("MultipageTiffSplitter_Logo", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -108,7 +108,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap06() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Neuen_Gruppen_Namen_Eingeben() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Neuen_Gruppen_Namen_Eingeben", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -118,7 +118,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap07() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Nummerierung() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Nummerierung", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -128,7 +128,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap08() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Provider() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Provider", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -138,7 +138,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap09() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Providerkonfiguration_Register() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Providerkonfiguration_Register", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -148,7 +148,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine lokalisierte Zeichenfolge ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceText() As String
+        Friend ReadOnly Property Logo32_Historie() As String
             Get
                 Return ResourceManager.GetString("Logo32_Historie", resourceCulture)
             End Get
@@ -157,7 +157,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap10() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo32_Lizenzdaten() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo32_Lizenzdaten", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -167,7 +167,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap11() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo32_Zugriffsrechte() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo32_Zugriffsrechte", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -177,7 +177,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap12() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo32_Mahnung() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo32_Mahnung", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -187,7 +187,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap13() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo32_Papierkorb() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo32_Papierkorb", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -197,7 +197,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap14() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo32_Papierkorb_geleert() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo32_Papierkorb_geleert", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -207,7 +207,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap15() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo32_Rechnungsdaten() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo32_Rechnungsdaten", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -217,7 +217,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap16() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo32_Veranlagung() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo32_Veranlagung", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -227,7 +227,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap17() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo48_Gruppen_Bearbeiten() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo48_Gruppen_Bearbeiten", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -237,7 +237,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap18() As System.Drawing.Bitmap
+        Friend ReadOnly Property StartpageBackground_16by9_LowRes() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("StartpageBackground_16by9_LowRes", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -247,7 +247,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap19() As System.Drawing.Bitmap
+        Friend ReadOnly Property Velbenor_Banner() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Velbenor_Banner", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -257,7 +257,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap20() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_aufw() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_aufw", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -267,7 +267,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap21() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Align_Center() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Align_Center", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -277,7 +277,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap22() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Align_Left() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Align_Left", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -287,7 +287,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap23() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Align_Right() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Align_Right", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -297,7 +297,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap24() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_ArrowDown() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_ArrowDown", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -307,7 +307,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap25() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_ArrowUp() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_ArrowUp", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -317,7 +317,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap26() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Back() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Back", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -327,7 +327,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap27() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Bold() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Bold", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -337,7 +337,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap28() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Cells() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Cells", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
@@ -347,7 +347,7 @@ Namespace Global.ProjectResources
         '''<summary>
         '''  Sucht eine stark typisierte Ressource vom Typ System.Drawing.Bitmap ähnlich.
         '''</summary>
-        Friend ReadOnly Property ResourceBitmap29() As System.Drawing.Bitmap
+        Friend ReadOnly Property Logo_Column() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Logo_Column", resourceCulture)
                 Return CType(obj, System.Drawing.Bitmap)
