@@ -81,12 +81,12 @@ Public Class ClsQueryHelper
                     Dim strSplit As String() = strSuchfilter.Split("|")
                     Dim strFeld As String = strSplit(0).ToString
                     Dim strKopf As String = strSplit(1).ToString
-                    Dim arrxxfeld As String = strSplit(2).ToString
+                    Dim strInxSuchFeld As String = strSplit(2).ToString
                     ' Only the text after the first dot is used as the address field name. A third
                     ' part without a dot throws IndexOutOfRangeException.
-                    Dim [to] = arrxxfeld.Split(".")
-                    Dim coValue = [to](0)
-                    Dim Feldname As String = [to](1)
+                    Dim arrTabelleFeld = strInxSuchFeld.Split(".")
+                    Dim coValue = arrTabelleFeld(0)
+                    Dim Feldname As String = arrTabelleFeld(1)
                     Dim Feldwert As String = CStr(addressInfo.GetValue(Feldname))
                     Dim AKundennummer As String = CStr(addressInfo.GetValue("Kundennummer"))
                 Next
@@ -108,10 +108,10 @@ Public Class ClsQueryHelper
                         Dim strSplit As String() = x.Split("|")
                         Dim strFeld As String = strSplit(0).ToString
                         Dim strKopf As String = strSplit(1).ToString
-                        Dim arrxxfeld As String = strSplit(2).ToString
-                        Dim [to] = arrxxfeld.Split(".")
-                        Dim coValue = [to](0)
-                        Feldname = [to](1)
+                        Dim strInxSuchFeld As String = strSplit(2).ToString
+                        Dim arrTabelleFeld = strInxSuchFeld.Split(".")
+                        Dim coValue = arrTabelleFeld(0)
+                        Feldname = arrTabelleFeld(1)
                         Feldwert = address.GetMemberValue(Feldname)
 
                         AKundennummer = CStr(address.GetMemberValue("Kundennummer"))
@@ -131,10 +131,10 @@ Public Class ClsQueryHelper
                         Dim strSplit As String() = x.Split("|")
                         Dim strFeld As String = strSplit(0).ToString
                         Dim strKopf As String = strSplit(1).ToString
-                        Dim arrxxfeld As String = strSplit(2).ToString
-                        Dim [to] = arrxxfeld.Split(".")
-                        Dim coValue = [to](0)
-                        Feldname = [to](1)
+                        Dim strInxSuchFeld As String = strSplit(2).ToString
+                        Dim arrTabelleFeld = strInxSuchFeld.Split(".")
+                        Dim coValue = arrTabelleFeld(0)
+                        Feldname = arrTabelleFeld(1)
                         Feldwert = address.GetMemberValue(Feldname)
                         AKundennummer = CStr(address.GetMemberValue("Kundennummer"))
                     Next

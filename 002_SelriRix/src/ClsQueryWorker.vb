@@ -180,7 +180,7 @@ Public Class ClsQueryWorker
         Dim Suchfelder As List(Of String) = Nothing
         If Not Suchfelder Is Nothing Then
             Dim SuchKriterium As String = Get_WhereFilterKriterium(Suchfelder, DokumentenKlasse) '2.0.9.1
-            Dim suchdaten As List(Of String) = Get_SuchdatenVonArchffQuery(Suchfelder, DokumentenKlasse, SuchKriterium, scp, addrInfo, addrs)
+            Dim suchdaten As List(Of String) = Get_SuchdatenVonArchivFileQuery(Suchfelder, DokumentenKlasse, SuchKriterium, scp, addrInfo, addrs)
             ' With no filter values, a non-empty criterion is used as the only search value; an
             ' empty criterion leaves the list empty.
             If suchdaten.Count <= 0 Then
@@ -192,7 +192,7 @@ Public Class ClsQueryWorker
         Return Nothing
     End Function
 
-    Private Function Get_SuchdatenVonArchffQuery(SearchFieldList As List(Of String), ArchiveDocumentClassName As String, FilterCriteria As String, scope As AdressScope, addressInfo As ICurrentViewData, addresses As IEnumerable(Of Address)) As List(Of String)
+    Private Function Get_SuchdatenVonArchivFileQuery(SearchFieldList As List(Of String), ArchiveDocumentClassName As String, FilterCriteria As String, scope As AdressScope, addressInfo As ICurrentViewData, addresses As IEnumerable(Of Address)) As List(Of String)
         Dim ListeFilterwerte As New List(Of String)
 
         Return ListeFilterwerte

@@ -605,11 +605,11 @@ Public Class FrmWizBerichtCobraSuche
 					' Each entry from Stringzerlegen is split at "=". Index 1 must exist, and it
 					' must parse as an Integer. Otherwise an exception ends the loop, and the
 					' catch below reports it; rows already updated keep their values.
-					Dim treenner() As String = (clsSpaltentyp.Stringzerlegen(configInhalt))
-					For i As Integer = 0 To treenner.Length - 1
-						Dim sdzTren() As String = treenner(i).Split("="c)
-						Dim schlagwort As String = sdzTren(0)
-						Dim spaltentyp As String = sdzTren(1)
+					Dim spaltenTypEintraege() As String = (clsSpaltentyp.Stringzerlegen(configInhalt))
+					For i As Integer = 0 To spaltenTypEintraege.Length - 1
+						Dim eintragTeile() As String = spaltenTypEintraege(i).Split("="c)
+						Dim schlagwort As String = eintragTeile(0)
+						Dim spaltentyp As String = eintragTeile(1)
 						For Each row As DataGridViewRow In DgvSpaltenTyp.Rows
 							If row.Cells(0).Value = schlagwort Then
 								' Rows are matched by exact keyword text. Saved entries whose
@@ -800,28 +800,27 @@ Sie haben die Möglichkeit Berichte für Cobra Suche Menü erstellen"
     Private Sub SpeicherprozessAusfuehren()
 
         Dim mylist As List(Of String)
-        Dim tren() As String
         Dim Schlagwort As String
 		Try
             ' In new mode StatistikDateiName is set when the keyword page is entered.
-            Dim myDate As New IniSearch(StatistikDateiName, _zalbefenSysInfo.SystemLogfad)
-            myDate.CAPTION = txtBezeichnung.Text
+            Dim iniData As New IniSearch(StatistikDateiName, _zalbefenSysInfo.SystemLogfad)
+            iniData.CAPTION = txtBezeichnung.Text
 			
-            myDate.ARCHIVDB = cmbArchiveDb.Text
-            myDate.DOKUMENTKLASSE = cmbDokumentenklasse.Text
-            myDate.SUCHEAKTIV = chkBoxSuchStatistikAktiv.Checked
-			myDate.SPALTENTYPEN = CStr(SpaltenTypListe(Me.DgvSpaltenTyp))
+            iniData.ARCHIVDB = cmbArchiveDb.Text
+            iniData.DOKUMENTKLASSE = cmbDokumentenklasse.Text
+            iniData.SUCHEAKTIV = chkBoxSuchStatistikAktiv.Checked
+			iniData.SPALTENTYPEN = CStr(SpaltenTypListe(Me.DgvSpaltenTyp))
             ' The round trip through the culture string drops the sub-second part of the
             ' timestamp.
-            myDate.LASTCHANGE = CDate(Date.Now.ToString)
-            myDate.Berichtstyp = IniEnum.AwlInoxSearch.CobraFeldwerte.ToString
+            iniData.LASTCHANGE = CDate(Date.Now.ToString)
+            iniData.Berichtstyp = IniEnum.AwlInoxSearch.CobraFeldwerte.ToString
 			' This relies on the text having the item format built in StamdatenMaskeNach. Index 0
 			' is the caption and index 1 the real field name, and Trim removes the 100-space
 			' padding.
 			Dim Trenner() As String = cmbDokumentenfeld.Text.Split(_zalbefenSysInfo.Separator)
 
-			myDate.CobraDokTabelleShow = Trenner(0).Trim
-			myDate.CobraDokTabelleReal = Trenner(1).Trim
+			iniData.CobraDokTabelleShow = Trenner(0).Trim
+			iniData.CobraDokTabelleReal = Trenner(1).Trim
 
 			Schlagwort = String.Empty
 			' The fields are joined in list order, which is the order set with the up and down
@@ -834,15 +833,15 @@ Sie haben die Möglichkeit Berichte für Cobra Suche Menü erstellen"
                     Schlagwort = Schlagwort & _zalbefenSysInfo.Separator & lstgewaehlteSchlagwoerter.Items.Item(i).ToString
                 End If
 			Next
-			myDate.LISTFIELDS = Schlagwort
+			iniData.LISTFIELDS = Schlagwort
 			' A date filter stores the chosen field with scope Datum. Without one, the field is
 			' stored empty and the scope is Dok.
 			If ChkDatumsFilter.Checked = True Then
-				myDate.DATUMSFELD = cmbDatumsfeld.Text
-				myDate.ADRESSSCOPE = Indexingmode.Datum
+				iniData.DATUMSFELD = cmbDatumsfeld.Text
+				iniData.ADRESSSCOPE = Indexingmode.Datum
 			Else
-				myDate.DATUMSFELD = ""
-				myDate.ADRESSSCOPE = Indexingmode.Dok
+				iniData.DATUMSFELD = ""
+				iniData.ADRESSSCOPE = Indexingmode.Dok
 			End If
             '------------------------------------------------------Klassennamen auslesen------------------------------------------------------------
             mylist = _searchitems.IniDateiListeLesen(_zalbefenSysInfo.CobraServerBenutzerPfad, "*.ini")

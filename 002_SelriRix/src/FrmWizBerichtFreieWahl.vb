@@ -11,9 +11,9 @@ Public Class FrmWizBerichtFreieWahl
         Lizenztool.InitializeDLL("<LICENSE_KEY>")
         objZalbefenSysInfo = ZalbefenSysInfo
         log.LogPfadFestlegen(ZalbefenSysInfo.SystemLogfad)
-        romIniSettings = ini
+        objIniSettings = ini
         objVelbenorSearchDb = New velbenorHelper(ZalbefenSysInfo, ini)
-        objsearchSearchItemConf = New SearchItemConf(objZalbefenSysInfo, romIniSettings)
+        objsearchSearchItemConf = New SearchItemConf(objZalbefenSysInfo, objIniSettings)
 
 
     End Sub
@@ -28,7 +28,7 @@ Public Class FrmWizBerichtFreieWahl
     Dim objZalbefenSysInfo As ZalbefenSysinfo
     Dim objVelbenorSearchDb As velbenorHelper
     Dim objsearchSearchItemConf As SearchItemConf
-    Dim romIniSettings As IniSettings
+    Dim objIniSettings As IniSettings
 
 #End Region
 
@@ -748,7 +748,7 @@ Public Class FrmWizBerichtFreieWahl
     ''' </summary>
     Private Sub Dgv_Suchinhalte_Bestuecken()
 
-        Dim SearchItemConf As New SearchItemConf(objZalbefenSysInfo, romIniSettings)
+        Dim SearchItemConf As New SearchItemConf(objZalbefenSysInfo, objIniSettings)
         Dim Found As List(Of String)
 
         Found = SearchItemConf.SearchItemsInINISchreiben()
@@ -1090,20 +1090,20 @@ Public Class FrmWizBerichtFreieWahl
 
             ' bestimmung des stings
             objiniSuquelleLesen.Berichtstyp = IniEnum.AwlInoxSearch.FreieEingabe.ToString
-            Dim strLStFld As String = String.Empty
+            Dim strListFields As String = String.Empty
             ' Joins the selected keywords in list order. Example: Kunde, Datum, Betrag with
             ' separator ";" gives "Kunde;Datum;Betrag". An empty list gives "".
             For i As Integer = 0 To Me.lstgewaehlteSchlagwoerter.Items.Count - 1
                 If i = 0 Then
-                    strLStFld = Me.lstgewaehlteSchlagwoerter.Items(i).ToString
+                    strListFields = Me.lstgewaehlteSchlagwoerter.Items(i).ToString
                 End If
                 If i > 0 Then
-                    strLStFld &= Me.objZalbefenSysInfo.Separator & Me.lstgewaehlteSchlagwoerter.Items(i).ToString
+                    strListFields &= Me.objZalbefenSysInfo.Separator & Me.lstgewaehlteSchlagwoerter.Items(i).ToString
                 End If
             Next
 
 
-            objiniSuquelleLesen.LISTFIELDS = strLStFld
+            objiniSuquelleLesen.LISTFIELDS = strListFields
 
             'Prüfen, ob das DatumsFeld gefiltert wurde und setzen der Option
 

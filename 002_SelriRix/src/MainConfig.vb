@@ -10,9 +10,9 @@ Public Class MainConfig
 
     Private strVelbenorEmpfangsPfad As String
     Private strSaveVelbenorImPfad As String
-    Private dCom As ZalbefenSysinfo
+    Private oSysInfo As ZalbefenSysinfo
     Private oConfig As IniSettings
-    Private OINos As velbenorHelper
+    Private oVelbenorHelper As velbenorHelper
     Private oCobraFunctions As cobraFunctions
     Private Einstellungen As Einstellungen
     Private ItemIni As SearchItemConf
@@ -21,24 +21,24 @@ Public Class MainConfig
     Public Sub New(ByVal ZalbefenSysInfo As ZalbefenSysinfo, ByVal ini As IniSettings)
         InitializeComponent()
         InitializeDLL("DLL_LICENSE_KEY_PLACEHOLDER")
-        dCom = ZalbefenSysInfo
+        oSysInfo = ZalbefenSysInfo
         LogPfadFestlegen(ZalbefenSysInfo.SystemLogfad)
         oConfig = ini
-        OINos = New velbenorHelper(ZalbefenSysInfo, ini)
-        oCobraFunctions = New cobraFunctions(dCom, oConfig)
-        ItemIni = New SearchItemConf(dCom, oConfig)
-        UserIni = New IniUser(dCom.InoxsionUserAnmeldeDatei, dCom.SystemLogfad)
+        oVelbenorHelper = New velbenorHelper(ZalbefenSysInfo, ini)
+        oCobraFunctions = New cobraFunctions(oSysInfo, oConfig)
+        ItemIni = New SearchItemConf(oSysInfo, oConfig)
+        UserIni = New IniUser(oSysInfo.InoxsionUserAnmeldeDatei, oSysInfo.SystemLogfad)
     End Sub
 
 
     Private Sub MainConfig_Load(sender As Object, e As EventArgs) Handles Me.Load
         lblDokumentfeldTitle.Text = "Dokumentfelder: "
-        Me.Text = "VelbenorProvider " & dCom.VelbenorConnectorVersion
-        ' Provider settings are read here and written back by SpracheSpeichern when the window is
+        Me.Text = "VelbenorProvider " & oSysInfo.VelbenorConnectorVersion
+        ' Provider settings are read here and written back by EinstellungenSpeichern when the window is
         ' closed with btSchliessen.
-        dCom.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read)
+        oSysInfo.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.read)
         Me.MaximizeBox = False
-        Einstellungen = New Einstellungen(oConfig, dCom)
+        Einstellungen = New Einstellungen(oConfig, oSysInfo)
         CobraKonfigurationLesen()
     End Sub
 
@@ -46,15 +46,15 @@ Public Class MainConfig
         ' Without an Velbenor user, the licence details are replaced by a notice and all
         ' configuration lists and buttons are disabled. The user tab is not filled in this case.
         ' This runs on Shown, so the window is already visible behind the message.
-        If dCom.VelbenorUservorhanden = False Then
-            lblCobraVersion.Text = dCom.CobraVersion
-            lblcobraVersionNummer.Text = "Version: " & dCom.CobraVersionNummer
+        If oSysInfo.VelbenorUservorhanden = False Then
+            lblCobraVersion.Text = oSysInfo.CobraVersion
+            lblcobraVersionNummer.Text = "Version: " & oSysInfo.CobraVersionNummer
             lblVelbenorName.Text = "Lizenzdateien nicht vorhanden"
             lblVelbenorVersions.Text = "Lizenzdateien nicht vorhanden"
 
-            lblProviderVersion.Text = "Version: " & dCom.VelbenorConnectorVersion
+            lblProviderVersion.Text = "Version: " & oSysInfo.VelbenorConnectorVersion
             lblProvider.Text = "Lizenzdateien nicht vorhanden"
-            MessageBox.Show("Cobra ist über das Netzwerk nicht verfügbar." & vbNewLine & "Der User: " & dCom.UserLongname & " kann keine Informationen erstellen." & vbNewLine & "Bitte in die Cobra Datenbank anmelden und die Konfiguration nochmal aktivieren!", "Cobra Datenbank nicht erreichbar", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            MessageBox.Show("Cobra ist über das Netzwerk nicht verfügbar." & vbNewLine & "Der User: " & oSysInfo.UserLongname & " kann keine Informationen erstellen." & vbNewLine & "Bitte in die Cobra Datenbank anmelden und die Konfiguration nochmal aktivieren!", "Cobra Datenbank nicht erreichbar", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             LstKonfigurierteStatistiken.Enabled = False
             lstBoxCobraTabellen.Enabled = False
             btDokWizard.Enabled = False
@@ -63,13 +63,13 @@ Public Class MainConfig
             btStatitikBearbeiten.Enabled = False
             btDokConBearbeiten.Enabled = False
         Else
-            Dim lic As Lizenzkontrolle = New Lizenzkontrolle(dCom, oConfig)
+            Dim lic As Lizenzkontrolle = New Lizenzkontrolle(oSysInfo, oConfig)
 
-            lblCobraVersion.Text = dCom.CobraVersion
-            lblcobraVersionNummer.Text = "Version: " & dCom.CobraVersionNummer
+            lblCobraVersion.Text = oSysInfo.CobraVersion
+            lblcobraVersionNummer.Text = "Version: " & oSysInfo.CobraVersionNummer
             lblVelbenorName.Text = lic.VelbenorVersionsName
             lblVelbenorVersions.Text = "Version: " & lic.VelbenorVersionsNummer
-            lblProviderVersion.Text = "Version: " & dCom.VelbenorConnectorVersion
+            lblProviderVersion.Text = "Version: " & oSysInfo.VelbenorConnectorVersion
             lblProvider.Text = lic.ConnectorVersionName
 
             ' Fallback text when the licence gives no connector name.
@@ -82,18 +82,18 @@ Public Class MainConfig
     End Sub
 
     Private Sub VelbenorBenutzerAnzeigen()
-        Dim CobraHandle As cobraFunctions = New cobraFunctions(Me.dCom, Me.oConfig)
-        Dim InoxisonTable As System.Collections.Hashtable = CobraHandle.GetUserHashTable
+        Dim CobraHandle As cobraFunctions = New cobraFunctions(Me.oSysInfo, Me.oConfig)
+        Dim CobraUserTable As System.Collections.Hashtable = CobraHandle.GetUserHashTable
         Dim entry As String
-        If (Not InoxisonTable Is Nothing) Then
-            If InoxisonTable.Count > 0 Then
-                For Each entry In InoxisonTable.Keys
+        If (Not CobraUserTable Is Nothing) Then
+            If CobraUserTable.Count > 0 Then
+                For Each entry In CobraUserTable.Keys
                     ' Each entry is the display name, 100 spaces, the separator, then the user
                     ' key. The spaces push the key out of view in the narrow list. Trim removes
                     ' them again when cobraUserAuslesen and btBenutzerspeichern_Click split on the
                     ' separator. Element 0 is the name and element 1 is the key used in the user
                     ' INI.
-                    LstBoxcobraUser.Items.Add(InoxisonTable.Item(entry) & Space(100) & dCom.Separator & entry)
+                    LstBoxcobraUser.Items.Add(CobraUserTable.Item(entry) & Space(100) & oSysInfo.Separator & entry)
                 Next
                 ' The handlers are only attached when the table has entries. With a Nothing or
                 ' empty table the list stays empty and selecting or typing does nothing.
@@ -108,7 +108,7 @@ Public Class MainConfig
 
     Private Sub cobraUserAuslesen()
         Dim user As String = LstBoxcobraUser.SelectedItem.ToString
-        Dim userstring As String() = user.Split(dCom.Separator)
+        Dim userstring As String() = user.Split(oSysInfo.Separator)
 
         lblcobraLongname.Text = "User: " & userstring(0).Trim & " alias " & userstring(1).Trim & vbCrLf
 
@@ -125,7 +125,7 @@ Public Class MainConfig
     Private Sub btBenutzerspeichern_Click(sender As Object, e As EventArgs) Handles btBenutzerspeichern.Click
 
         Dim user As String = LstBoxcobraUser.SelectedItem.ToString
-        Dim userstring As String() = user.Split(dCom.Separator)
+        Dim userstring As String() = user.Split(oSysInfo.Separator)
 
         ' Credentials are written to the user INI only after the server accepts them. On failure
         ' nothing is stored and the save button stays enabled.
@@ -148,11 +148,11 @@ Public Class MainConfig
 
         Try
 
-            meinInoxsionWorker = New DrataNo.DrataNo.InxWorker(Me.dCom.InoxsionWebServer, Me.dCom.InoxsionWebServerPort, txtInxUser.Text, txtInxPasswort.Text, Me.dCom.SystemLogfad, "YOUR_CLIENT_ID")
+            meinInoxsionWorker = New DrataNo.DrataNo.InxWorker(Me.oSysInfo.InoxsionWebServer, Me.oSysInfo.InoxsionWebServerPort, txtInxUser.Text, txtInxPasswort.Text, Me.oSysInfo.SystemLogfad, "YOUR_CLIENT_ID")
             ' Logs in with the typed credentials and then checks that the typed user exists.
             Ergebnis = meinInoxsionWorker.UserVorhanden(txtInxUser.Text, "")
         Catch ex As Exception
-            tools.log.Logschreiben(Environment.UserName & vbTab & Environment.MachineName & vbTab & Me.GetType.Name & vbTab & "Error:" & vbTab & ex.Message & vbTab & "Login mit dem Server:" & vbTab & Me.dCom.InoxsionWebServer & vbCrLf)
+            tools.log.Logschreiben(Environment.UserName & vbTab & Environment.MachineName & vbTab & Me.GetType.Name & vbTab & "Error:" & vbTab & ex.Message & vbTab & "Login mit dem Server:" & vbTab & Me.oSysInfo.InoxsionWebServer & vbCrLf)
             Ergebnis = False
         End Try
         Return Ergebnis
@@ -188,7 +188,7 @@ Public Class MainConfig
     Private Sub KonfiguriertenStatistikenuebernehmen()
         Dim SearchItems As List(Of String)
         Dim Item As String
-        Dim ItemIni As SearchItemConf = New SearchItemConf(dCom, oConfig)
+        Dim ItemIni As SearchItemConf = New SearchItemConf(oSysInfo, oConfig)
         SearchItems = ItemIni.SearchItemsInINISchreiben()
         LstKonfigurierteStatistiken.Items.Clear()
         For Each Item In SearchItems
@@ -213,14 +213,14 @@ Public Class MainConfig
             If LstKonfigurierteStatistiken.Items.Count > 0 Then
                 If LstKonfigurierteStatistiken.SelectedItems.Count > 0 Then
                     Statistik = LstKonfigurierteStatistiken.SelectedItem.ToString
-                    StatistikFile = dCom.CobraServerBenutzerPfad & Statistik & ".ini"
+                    StatistikFile = oSysInfo.CobraServerBenutzerPfad & Statistik & ".ini"
                     With txtStatistikInfo
                         .Text = Einstellungen.BerichtsinfoAuslesen(LstKonfigurierteStatistiken.SelectedItem.ToString)
                         .Font = New Drawing.Font("Courier", 10, FontStyle.Regular)
                         .ScrollBars = ScrollBars.Both
                         .Refresh()
                     End With
-                    lblStatistikListbox.Text = "Konfiguration Version: " & dCom.CobraVersion
+                    lblStatistikListbox.Text = "Konfiguration Version: " & oSysInfo.CobraVersion
                     GrpStatistikConfig.Text = "Konfiguration: " & LstKonfigurierteStatistiken.SelectedItem.ToString
                     btStatitikNeu.Enabled = True
                     btStatitikBearbeiten.Enabled = True
@@ -268,8 +268,8 @@ Public Class MainConfig
         btStatitikBearbeiten.Enabled = False
         Dim StatistikIni As IniSearch
         If LstKonfigurierteStatistiken.Items.Count >= 0 AndAlso LstKonfigurierteStatistiken.SelectedItem IsNot Nothing Then
-            dateiname = dCom.CobraServerBenutzerPfad & LstKonfigurierteStatistiken.SelectedItem.ToString & ".ini"
-            StatistikIni = New IniSearch(dateiname, dCom.SystemLogfad)
+            dateiname = oSysInfo.CobraServerBenutzerPfad & LstKonfigurierteStatistiken.SelectedItem.ToString & ".ini"
+            StatistikIni = New IniSearch(dateiname, oSysInfo.SystemLogfad)
             ' The search type is stored in the INI as the enum member's name. Any value other than
             ' CobraFeldwerte opens the free-entry wizard.
             If StatistikIni.Berichtstyp = IniEnum.AwlInoxSearch.CobraFeldwerte.ToString Then
@@ -288,12 +288,12 @@ Public Class MainConfig
         btStatistikLoeschen.Enabled = False
         If LstKonfigurierteStatistiken.Items.Count >= 1 Then
             If Not LstKonfigurierteStatistiken.SelectedItem Is Nothing Then
-                dateiname = dCom.CobraServerBenutzerPfad & LstKonfigurierteStatistiken.SelectedItem.ToString & ".ini"
+                dateiname = oSysInfo.CobraServerBenutzerPfad & LstKonfigurierteStatistiken.SelectedItem.ToString & ".ini"
                 ' The search INI is deleted first. The search list is then read and saved again,
                 ' so the rebuilt list no longer contains the removed search.
                 If System.IO.File.Exists(dateiname) Then
                     System.IO.File.Delete(dateiname)
-                    SearchItemList = ItemIni.IniDateiListeLesen(dCom.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)
+                    SearchItemList = ItemIni.IniDateiListeLesen(oSysInfo.CobraServerBenutzerPfad, mdlGlobaleVariablen.IniDateiListe)
                     ItemIni.SeachItemsSpeichern(ItemIni.SearchInisInSearchItemsUmbauen(SearchItemList))
                     KonfiguriertenStatistikenuebernehmen()
                 Else
@@ -313,7 +313,7 @@ Public Class MainConfig
     Private Sub NeueSuche(ByVal Mode As IniEnum.ConfigMode, ByVal SuchDateiName As String, ByVal SuchName As String)
 
         Dim statistikwizard As FrmWizBerichtFreieWahl
-        statistikwizard = New FrmWizBerichtFreieWahl(dCom, oConfig)
+        statistikwizard = New FrmWizBerichtFreieWahl(oSysInfo, oConfig)
         Dim bounds As System.Drawing.Rectangle = Screen.GetBounds(statistikwizard)
         With statistikwizard
             .ConfigMode = Mode
@@ -338,7 +338,7 @@ Public Class MainConfig
     Private Sub NeueCobraSuche(ByVal Mode As IniEnum.ConfigMode, ByVal SuchDateiName As String, ByVal SuchName As String)
 
         Dim CobraStatistikWizard As FrmWizBerichtCobraSuche
-        CobraStatistikWizard = New FrmWizBerichtCobraSuche(dCom, oConfig)
+        CobraStatistikWizard = New FrmWizBerichtCobraSuche(oSysInfo, oConfig)
         Dim bounds As System.Drawing.Rectangle = Screen.GetBounds(CobraStatistikWizard)
         With CobraStatistikWizard
             .ConfigMode = Mode
@@ -400,7 +400,7 @@ Public Class MainConfig
                     .Refresh()
                 End With
 
-                lblDokumentfeldTitle.Text = "DokumentFelder :" & dCom.CobraVersion
+                lblDokumentfeldTitle.Text = "DokumentFelder :" & oSysInfo.CobraVersion
                 grpConfigDetails.Text = "Konfiguration: " & Item
                 btDokWizard.Enabled = True
                 'Get CONFIGSTATUS
@@ -436,7 +436,7 @@ Public Class MainConfig
         Dim dokklasse As frmWizDokKlass
         ' The wizard receives table, separator and field in one string. An empty field starts a
         ' new configuration, and "editdokclass" reworks an existing one.
-        dokklasse = New frmWizDokKlass(Tabelle & dCom.Separator & Feld, oConfig, dCom)
+        dokklasse = New frmWizDokKlass(Tabelle & oSysInfo.Separator & Feld, oConfig, oSysInfo)
         Dim bounds As System.Drawing.Rectangle = Screen.GetBounds(dokklasse)
         With dokklasse
             .MaximizeBox = False
@@ -473,24 +473,24 @@ Public Class MainConfig
     ''' save.
     ''' </summary>
     Private Sub btSchliessen_Click(sender As Object, e As EventArgs) Handles btSchliessen.Click
-        SpracheSpeichern()
+        EinstellungenSpeichern()
         Me.Close()
         Me.Dispose()
     End Sub
 
-    Private Sub SpracheSpeichern()
+    Private Sub EinstellungenSpeichern()
         ' Records the CRM short name as the last user who changed the settings before they are
         ' written.
-        oConfig.USERCHANGED = dCom.UserShortname
-        dCom.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.write)
+        oConfig.USERCHANGED = oSysInfo.UserShortname
+        oSysInfo.ProviderSettingsLesenSchreiben(IniEnum.ConfigReadWrite.write)
     End Sub
 
     Private Sub btKonfigurierteStatistikenUebernehmen_Click(sender As Object, e As EventArgs)
         If LstKonfigurierteStatistiken.SelectedItems.Count > 0 Then
             Dim Statistik As String = LstKonfigurierteStatistiken.SelectedItem.ToString
-            Dim InfoFile As String = dCom.CobraServerBenutzerPfad & Statistik & ".ini"
-            Dim InfoIni As IniSearch = New IniSearch(InfoFile, dCom.SystemLogfad)
-            Dim neueListe As List(Of String) = ItemIni.IniDateiListeLesen(dCom.CobraServerBenutzerPfad, "SearchItemList.ini")
+            Dim InfoFile As String = oSysInfo.CobraServerBenutzerPfad & Statistik & ".ini"
+            Dim InfoIni As IniSearch = New IniSearch(InfoFile, oSysInfo.SystemLogfad)
+            Dim neueListe As List(Of String) = ItemIni.IniDateiListeLesen(oSysInfo.CobraServerBenutzerPfad, "SearchItemList.ini")
             ItemIni.SeachItemsSpeichern(ItemIni.SearchInisInSearchItemsUmbauen(neueListe))
         End If
     End Sub
@@ -512,7 +512,7 @@ Public Class MainConfig
     End Sub
 
     Private Sub Info()
-        lblProductName.Text = "VelbenorProvider Version : " & dCom.VelbenorConnectorVersion.ToString() & vbCrLf
+        lblProductName.Text = "VelbenorProvider Version : " & oSysInfo.VelbenorConnectorVersion.ToString() & vbCrLf
         lblInfo.Text = "Info"
 
 

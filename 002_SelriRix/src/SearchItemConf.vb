@@ -178,14 +178,14 @@ Public Class SearchItemConf
                 ' so that path must end with a separator. Caption "Cobra Suche 3" gives the path
                 ' followed by "Cobra Suche 3.ini". Items with equal captions write the same file,
                 ' and the later one wins.
-                FileHelpers.LabelText = _ZalbefenSysInfo.CobraServerBenutzerPfad & sitem.Caption & ".ini"
+                FileHelpers.SuchIniDatei = _ZalbefenSysInfo.CobraServerBenutzerPfad & sitem.Caption & ".ini"
 
-                If IO.File.Exists(FileHelpers.LabelText) Then
-                    IO.File.Delete(FileHelpers.LabelText)
+                If IO.File.Exists(FileHelpers.SuchIniDatei) Then
+                    IO.File.Delete(FileHelpers.SuchIniDatei)
                 End If
                 ' Encoding.Default matches the read in SearchInisInSearchItemsUmbauen, so umlauts
                 ' survive the round trip through ProviderSettings.
-                Using iniwrite As New IO.StreamWriter(FileHelpers.LabelText, False, System.Text.Encoding.Default)
+                Using iniwrite As New IO.StreamWriter(FileHelpers.SuchIniDatei, False, System.Text.Encoding.Default)
 
                     ' Only text that already holds the INXSUCHENAME= key is written as is. Anything
                     ' else becomes one empty INXSUCHENAME= line, so "Cobra Suche 2" from

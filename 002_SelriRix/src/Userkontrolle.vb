@@ -63,7 +63,7 @@ Public Class Userkontrolle
     Public Function cobraUsergueltig() As IniEnum.UserLogin
 
         'SHIFT-taste  pre
-        Dim ssshift As Boolean = ((Control.ModifierKeys And Keys.Shift) <> 0)
+        Dim shiftGedrueckt As Boolean = ((Control.ModifierKeys And Keys.Shift) <> 0)
 
         Dim Login As IniEnum.UserLogin = IniEnum.UserLogin.AnmeldungFehlgeschlagen
         Dim sperre As Integer = 0
@@ -92,7 +92,7 @@ Public Class Userkontrolle
                 Login = IniEnum.UserLogin.UserNichtvorhanden
             End If
             'SHIFT-taste  post
-            If Me.holeVelbenorWebServerEintrag Or ssshift Then
+            If Me.holeVelbenorWebServerEintrag Or shiftGedrueckt Then
                 zeigeNutzerkontrolle()
                 If UserAnmeldungPruefen() Then Return IniEnum.UserLogin.erfolgreich
             Else

@@ -403,13 +403,13 @@ Public Class velbenorHelper
 
         ' The ID is looked up from the GUID. The result is an empty string when the ID is numeric
         ' and Nothing otherwise, so callers can tell a found document from a missing one.
-        Dim DokumentCapion As String = _IxWorker.GetIdFromGuid(Datenbank, DokGuid)
+        Dim DokumentIdString As String = _IxWorker.GetIdFromGuid(Datenbank, DokGuid)
         Dim iDokId As Integer
         iDokId = 0
 
 
-        If IsNumeric(DokumentCapion) Then
-            iDokId = Integer.Parse(DokumentCapion)
+        If IsNumeric(DokumentIdString) Then
+            iDokId = Integer.Parse(DokumentIdString)
             Return ""
         Else
             Return Nothing
@@ -420,7 +420,7 @@ Public Class velbenorHelper
     Public Function AddDokumentBinary(Dateiname As String, CobraDokFeldLogical As String, identifier As String, DokumentenQuelle As IniEnum.DokumentenQuellen, keywords As IEnumerable(Of DmsKeyword)) As Boolean
         Dim KeywordString As String = String.Empty
         Dim erg As Boolean
-        Dim KeywordSrtingTmp As String = String.Empty
+        Dim KeywordStringTmp As String = String.Empty
         Dim tmpkeywordlist As List(Of String) = _IniSettings.GetSchlagwoerter(CobraDokFeldLogical)
         Try
             If (Not tmpkeywordlist Is Nothing) Then
@@ -444,8 +444,8 @@ Public Class velbenorHelper
                                     ' A prefixed entry is prefix, category path and name, as CobraSchlagWoerterlesen builds it; its last part is the keyword's name.
                                     If aryKeyword1(aryKeyword1.Length - 1) = keywords(i).KeywordName Then
                                         '' check Datum
-                                        KeywordSrtingTmp = CheckDateString(keywords(i).KeywordValue)
-                                        KeywordString = KeywordString & _IniSettings.GetSetDokfeld(CobraDokFeldLogical, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, "") & "#" & KeywordString0 & "=" & KeywordSrtingTmp & _ZalbefenSysInfo.Separator
+                                        KeywordStringTmp = CheckDateString(keywords(i).KeywordValue)
+                                        KeywordString = KeywordString & _IniSettings.GetSetDokfeld(CobraDokFeldLogical, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, "") & "#" & KeywordString0 & "=" & KeywordStringTmp & _ZalbefenSysInfo.Separator
                                         ' Only the first keyword with a matching name is used for
                                         ' each configured entry.
                                         Exit For
@@ -455,13 +455,13 @@ Public Class velbenorHelper
 
                             Next
                         Else
-                            KeywordSrtingTmp = Formatting.TextFormatter.FormatKeywordClass(KeywordString1) & "#" & Formatting.TextFormatter.FormatKeywordField(KeywordString1, KeywordString2)
+                            KeywordStringTmp = Formatting.TextFormatter.FormatKeywordClass(KeywordString1) & "#" & Formatting.TextFormatter.FormatKeywordField(KeywordString1, KeywordString2)
                             For i = 0 To keywords.Count - 1
                                 If keywords(i).KeywordDef.DmsKeywordType = DmsKeywordType.Date Then
 
                                     '' check Datum
-                                    KeywordSrtingTmp = CheckDateString(KeywordSrtingTmp)
-                                    If KeywordSrtingTmp = keywords(i).KeywordName Then
+                                    KeywordStringTmp = CheckDateString(KeywordStringTmp)
+                                    If KeywordStringTmp = keywords(i).KeywordName Then
                                         Dim datestring As String = CheckDateString(keywords(i).KeywordValue)
                                         KeywordString = KeywordString & _IniSettings.GetSetDokfeld(CobraDokFeldLogical, IniEnum.DocKey.DOKUMENTKLASSE, IniEnum.eGetSetMode.GetMode, "") & "#" & KeywordString0 & "=" & datestring & _ZalbefenSysInfo.Separator
                                         Exit For
@@ -513,8 +513,8 @@ Public Class velbenorHelper
                     If DatumTmp.Contains(".") Then
 
                         'Weitere Überprüfung auf numerische Werte
-                        Dim ihmdhadskm As String = DatumTmp.Substring(0, 3)
-                        If (IsNumeric(ihmdhadskm)) Then
+                        Dim ersteZeichen As String = DatumTmp.Substring(0, 3)
+                        If (IsNumeric(ersteZeichen)) Then
 
                             Dim strfDate As String = "0123456789. "
                             Dim strRes As String

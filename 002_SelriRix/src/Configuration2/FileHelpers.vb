@@ -21,7 +21,7 @@ Friend Module FileHelpers
 
     Public ItemList As New List(Of String)
 
-    Public LabelText As String
+    Public SuchIniDatei As String
 
     Public StatusText As String
 
@@ -113,24 +113,24 @@ Friend Module FileHelpers
     ''' <returns>True oder False</returns>
     ''' <remarks></remarks>
     Public Function IsWordCharacter(ByVal KeyCh As Char) As Boolean
-        Dim Bln48 As Boolean = False
+        Dim blnWortzeichen As Boolean = False
         ' Asc uses the system ANSI code page, so which non-ASCII characters pass depends on that
         ' code page. Digits, ASCII letters and a few fixed extra codes are accepted.
         Select Case Asc(KeyCh)
             Case 48 To 57, 8, 32, 152
-                Bln48 = True
+                blnWortzeichen = True
             Case 65 To 90
-                Bln48 = True
+                blnWortzeichen = True
             Case 97 To 122
-                Bln48 = True
+                blnWortzeichen = True
             Case 195, 214, 220
-                Bln48 = True
+                blnWortzeichen = True
             Case 228, 246, 252
-                Bln48 = True
+                blnWortzeichen = True
             Case Else
-                Bln48 = False
+                blnWortzeichen = False
         End Select
-        Return Bln48
+        Return blnWortzeichen
     End Function
 
     ''' <summary>
