@@ -12,8 +12,7 @@ Public Class cryptAES
                     Dim bytesToEncrypt As Byte() = Encoding.Unicode.GetBytes(plainText)
                     stream.Write(bytesToEncrypt, 0, bytesToEncrypt.Length)
                     stream.FlushFinalBlock()
-                    Dim encryptedBytes As String = Convert.ToBase64String(buffer.ToArray())
-                    Return encryptedBytes
+                    Return Convert.ToBase64String(buffer.ToArray())
                 End Using
             End Using
         End Function
@@ -30,8 +29,7 @@ Public Class cryptAES
                         bytesRead = stream.Read(bytesToDecrypt, bytesDecrypted, bytesToDecrypt.Length - bytesDecrypted)
                         bytesDecrypted += bytesRead
                     Loop While bytesRead > 0
-                    Dim plainText As String = Encoding.Unicode.GetString(bytesToDecrypt, 0, bytesDecrypted)
-                    Return plainText
+                    Return Encoding.Unicode.GetString(bytesToDecrypt, 0, bytesDecrypted)
                 End Using
             End Using
         End Function

@@ -169,7 +169,7 @@ Public Class FrmWizBerichtFreieWahl
 
         Call SetLanguage()
 
-        If CType(page, GNWizardFrameWork.WizardPage) Is WizPageDbWaehlen Then
+        If page Is WizPageDbWaehlen Then
             WizPageDbWaehlen.HasNextButton = True
             WizPageDbWaehlen.HasPreviousButton = True
             WizPageDbWaehlen.HasCancelButton = True
@@ -191,7 +191,7 @@ Public Class FrmWizBerichtFreieWahl
 
 
 
-        If CType(page, GNWizardFrameWork.WizardPage) Is WizPageSchlagwoerterWaehlen Then
+        If page Is WizPageSchlagwoerterWaehlen Then
             ' Name and archive are both final here, whichever was entered first.
             If Me.ConfigMode = IniEnum.ConfigMode.neu Then StatistikDateiName = objZalbefenSysInfo.CobraServerBenutzerPfad & Me.txtBezeichnung.Text & ".ini"
             WizPageSchlagwoerterWaehlen.HasFinishButton = False
@@ -212,7 +212,7 @@ Public Class FrmWizBerichtFreieWahl
 
         ' The grid is rebuilt from lstgewaehlteSchlagwoerter on every visit. Types chosen earlier
         ' go back to Text, or to the stored values in konfiguriert mode.
-        If CType(page, GNWizardFrameWork.WizardPage) Is WizPageSpaltenTyp Then
+        If page Is WizPageSpaltenTyp Then
             WizPageSpaltenTyp.HasFinishButton = False
             WizPageSpaltenTyp.HasNextButton = True
             WizPageSpaltenTyp.HasPreviousButton = True
@@ -228,7 +228,7 @@ Public Class FrmWizBerichtFreieWahl
 
         ' The filter page lists every keyword of the archive and class, not only the selected
         ' ones.
-        If CType(page, GNWizardFrameWork.WizardPage) Is WizPageFilter Then
+        If page Is WizPageFilter Then
             WizPageFilter.HasFinishButton = False
             WizPageFilter.HasNextButton = True
             WizPageFilter.HasPreviousButton = True
@@ -241,7 +241,7 @@ Public Class FrmWizBerichtFreieWahl
         Application.DoEvents()
 
         ' This is the last page and the only one with Finish.
-        If CType(page, GNWizardFrameWork.WizardPage) Is WizPageOptionen Then
+        If page Is WizPageOptionen Then
             WizPageOptionen.HasFinishButton = True
             WizPageOptionen.HasNextButton = False
             WizPageOptionen.HasPreviousButton = True
@@ -571,7 +571,7 @@ Public Class FrmWizBerichtFreieWahl
 
         If lstgewaehlteSchlagwoerter.Items.Count > 0 And lstgewaehlteSchlagwoerter.SelectedItems.Count > 0 Then
 
-            Dim i As Integer = CInt(lstgewaehlteSchlagwoerter.SelectedIndex)
+            Dim i As Integer = lstgewaehlteSchlagwoerter.SelectedIndex
 
             If i > 0 Then
 
@@ -592,7 +592,7 @@ Public Class FrmWizBerichtFreieWahl
 
         If lstgewaehlteSchlagwoerter.Items.Count > 0 And lstgewaehlteSchlagwoerter.SelectedItems.Count > 0 Then
 
-            Dim i As Integer = CInt(lstgewaehlteSchlagwoerter.SelectedIndex)
+            Dim i As Integer = lstgewaehlteSchlagwoerter.SelectedIndex
 
             ' The last item cannot move down.
             If i < lstgewaehlteSchlagwoerter.Items.Count - 1 Then

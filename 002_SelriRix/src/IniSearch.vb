@@ -46,11 +46,10 @@ Public Class IniSearch
         Get
             ' The type of the last argument picks the GetSetSetionKey overload and so the parsing
             ' rules. Passing "" here selects the String overload.
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Berichtstyp, "")
-            Berichtstyp = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Berichtstyp, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Berichtstyp, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Berichtstyp, value)
         End Set
     End Property
 
@@ -59,11 +58,10 @@ Public Class IniSearch
     ''' </summary>
     Property CobraDokTabelleReal() As String
         Get
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleReal, "")
-            CobraDokTabelleReal = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleReal, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleReal, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleReal, value)
         End Set
     End Property
     ''' <summary>
@@ -71,11 +69,10 @@ Public Class IniSearch
     ''' </summary>
     Property CobraDokTabelleShow() As String
         Get
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleShow, "")
-            CobraDokTabelleShow = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleShow, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleShow, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.CobraDokTabelleShow, value)
         End Set
     End Property
     ''' <summary>
@@ -85,11 +82,10 @@ Public Class IniSearch
         Get
             ' The Date literal selects the Date overload. Text that is not a date comes back as
             ' Nothing, which is Date.MinValue rather than 1/1/1900.
-            Dim dtmTempKuerzel As Date = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.LastChange, #1/1/1900#)
-            LASTCHANGE = dtmTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.LastChange, #1/1/1900#)
         End Get
         Set(value As Date)
-            Dim dtmTempKuerzel As Date = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.LastChange, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.LastChange, value)
         End Set
     End Property
     ''' <summary>
@@ -97,11 +93,10 @@ Public Class IniSearch
     ''' </summary>
     Property CAPTION() As String
         Get
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Caption, "")
-            CAPTION = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Caption, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Caption, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Caption, value)
         End Set
     End Property
 
@@ -110,11 +105,10 @@ Public Class IniSearch
     ''' </summary>
     Property ARCHIVDB() As String
         Get
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.ArchivDb, "")
-            ARCHIVDB = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.ArchivDb, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.ArchivDb, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.ArchivDb, value)
         End Set
     End Property
 
@@ -123,11 +117,10 @@ Public Class IniSearch
     ''' </summary>
     Property DOKUMENTKLASSE() As String
         Get
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Dokumentklasse, "")
-            DOKUMENTKLASSE = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Dokumentklasse, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Dokumentklasse, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Dokumentklasse, value)
         End Set
     End Property
     ''' <summary>
@@ -137,11 +130,10 @@ Public Class IniSearch
         Get
             ' False selects the Boolean overload. Only "[t]", "1" or "True" (as the set writes it), in any case, read as True;
             ' empty, missing or any other text reads as False.
-            Dim SearchAktiv As Boolean = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.SucheAktiv, False)
-            SUCHEAKTIV = SearchAktiv
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.SucheAktiv, False)
         End Get
         Set(value As Boolean)
-            Dim SearchAktiv As Boolean = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.SucheAktiv, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.SucheAktiv, value)
         End Set
     End Property
     ''' <summary>
@@ -150,11 +142,10 @@ Public Class IniSearch
     ''' </summary>
     Property SPALTENTYPEN() As String
         Get
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Spaltentypen, "")
-            SPALTENTYPEN = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Spaltentypen, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Spaltentypen, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Spaltentypen, value)
         End Set
     End Property
     ''' <summary>
@@ -164,11 +155,10 @@ Public Class IniSearch
     ''' </summary>
     Property LISTFIELDS() As String
         Get
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Listfields, "")
-            LISTFIELDS = strTempKuerzel
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Listfields, "")
         End Get
         Set(value As String)
-            Dim strTempKuerzel As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Listfields, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.Listfields, value)
         End Set
     End Property
 
@@ -177,11 +167,10 @@ Public Class IniSearch
     ''' </summary>
     Property DATUMSFELD() As String
         Get
-            Dim strDatF As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.DatumsFeld, "")
-            DATUMSFELD = strDatF
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.DatumsFeld, "")
         End Get
         Set(value As String)
-            Dim strDatF As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.DatumsFeld, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.DatumsFeld, value)
         End Set
     End Property
     ''' <summary>
@@ -194,11 +183,10 @@ Public Class IniSearch
         Get
             ' 0 selects the Integer overload. Non-numeric text reads as 0, which is also the
             ' per-file scope.
-            Dim IntGlobalAdresse As Integer = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.AdressScope, 0)
-            ADRESSSCOPE = IntGlobalAdresse
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.AdressScope, 0)
         End Get
         Set(value As Integer)
-            Dim IntGlobalAdresse As Integer = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.AdressScope, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.AdressScope, value)
         End Set
     End Property
 
@@ -207,11 +195,10 @@ Public Class IniSearch
     ''' </summary>
     Property RECHERCHEBEDINGUNG() As String
         Get
-            Dim strDbBD As String = GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.RechercheBedingung, "")
-            RECHERCHEBEDINGUNG = strDbBD
+            Return GetSetSetionKey(IniEnum.eGetSetMode.GetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.RechercheBedingung, "")
         End Get
         Set(value As String)
-            Dim strDbBD As String = GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.RechercheBedingung, value)
+            GetSetSetionKey(IniEnum.eGetSetMode.SetMode, IniEnum.SearchHeader.SearchItem, IniEnum.SearchKey.RechercheBedingung, value)
         End Set
     End Property
 
@@ -327,8 +314,7 @@ Public Class IniSearch
             Case IniEnum.eGetSetMode.GetMode
                 ' Values are trimmed on read, so blanks around a value in the file are not
                 ' returned.
-                Dim strTempKuerzel As String = INI_Read(SearchHeader.ToString(), SearchKey.ToString(), String.Empty, sIniSearchFile).Trim()
-                Return strTempKuerzel
+                Return INI_Read(SearchHeader.ToString(), SearchKey.ToString(), String.Empty, sIniSearchFile).Trim()
             Case IniEnum.eGetSetMode.SetMode
                 INI_Write(SearchHeader.ToString(), SearchKey.ToString(), value, sIniSearchFile)
                 ' Set mode returns Nothing, and the property setters discard it.

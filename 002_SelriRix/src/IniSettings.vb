@@ -52,8 +52,7 @@ Public Class IniSettings
 
         Select Case GetSetMode
             Case eGetSetMode.GetMode
-                Dim tmpGetVal As String = tools.tool.INI_Read(Dokumentfeld, IniKey.ToString, String.Empty, iniFile).Trim
-                Return tmpGetVal
+                Return tools.tool.INI_Read(Dokumentfeld, IniKey.ToString, String.Empty, iniFile).Trim
             Case eGetSetMode.SetMode
                 tools.tool.INI_Write(Dokumentfeld, IniKey.ToString, Wert, iniFile)
                 Return String.Empty
@@ -222,8 +221,7 @@ Public Class IniSettings
     Private Function GetSet_SettingsValue(GetSet As eGetSetMode, header As Settingsheader, Key As SettingsKey, Optional InputValue As String = "") As String
         Select Case GetSet
             Case eGetSetMode.GetMode
-                Dim tmpVal As String = tools.tool.INI_Read(header.ToString, Key.ToString, String.Empty, iniFile).Trim
-                Return tmpVal
+                Return tools.tool.INI_Read(header.ToString, Key.ToString, String.Empty, iniFile).Trim
 
             Case eGetSetMode.SetMode
                 tools.tool.INI_Write(header.ToString, Key.ToString, InputValue, iniFile)

@@ -588,7 +588,7 @@ Public Class InxAddin
         With miOpen
             .Caption = "Dokument anzeigen"
             .Name = CByte(1)
-            .Image = CType(ProjectResources.AppResources.Velbenor_Banner(), Image)
+            .Image = ProjectResources.AppResources.Velbenor_Banner()
             .BeginSeperator = True
             .Tooltip = "Dokument anzeigen"
         End With
@@ -597,7 +597,7 @@ Public Class InxAddin
         With miSaveAs
             .Caption = "speichern unter"
             .Name = CByte(2)
-            .Image = CType(ProjectResources.AppResources.Velbenor_Banner(), Image)
+            .Image = ProjectResources.AppResources.Velbenor_Banner()
             .BeginSeperator = True
             .Tooltip = "Dokument speichern unter"
         End With
@@ -606,7 +606,7 @@ Public Class InxAddin
         With miSendAs
             .Caption = "Dokument versenden"
             .Name = CByte(3)
-            .Image = CType(ProjectResources.AppResources.Velbenor_Banner(), Image)
+            .Image = ProjectResources.AppResources.Velbenor_Banner()
             .BeginSeperator = True
             .Tooltip = "Dokument versenden"
         End With

@@ -145,8 +145,7 @@ Public Class iniWebserver
     Private Function GetSet_SettingsValue(GetSet As IniEnum.eGetSetMode, header As IniEnum.Settingsheader, Key As IniEnum.SettingsKey, Optional InputValue As String = "") As String
         Select Case GetSet
             Case IniEnum.eGetSetMode.GetMode
-                Dim tmpVal As String = tools.tool.INI_Read(header.ToString, Key.ToString, String.Empty, iniFile).Trim
-                Return tmpVal
+                Return tools.tool.INI_Read(header.ToString, Key.ToString, String.Empty, iniFile).Trim
 
             Case IniEnum.eGetSetMode.SetMode
                 tools.tool.INI_Write(header.ToString, Key.ToString, InputValue, iniFile)

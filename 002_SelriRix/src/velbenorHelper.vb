@@ -91,8 +91,7 @@ Public Class velbenorHelper
 
     Public Function IsUserAvailable(Username As String, Archivename As String) As Boolean
         Try
-            Dim BrState As Boolean = _IxWorker.UserVorhanden(Username, Archivename)
-            Return BrState
+            Return _IxWorker.UserVorhanden(Username, Archivename)
         Catch ex As Exception
             ' Any exception is logged and reported as False, so a connection failure looks the same
             ' as a missing user to the caller.
@@ -103,9 +102,7 @@ Public Class velbenorHelper
 
     Public Function GetUserlist(Username As String, Archivename As String) As List(Of String)
         Try
-            Dim list = _IxWorker.GetUserListNurName(Archivename)
-
-            Return list
+            Return _IxWorker.GetUserListNurName(Archivename)
         Catch ex As Exception
             ' A failure is logged and returns Nothing rather than an empty list.
             log.Logschreiben(Environment.UserName & "$" & Environment.MachineName & "$" & ex.Message)
@@ -385,9 +382,7 @@ Public Class velbenorHelper
     ''' </summary>
     Private Function IsSecondDateNotEarlier(Datum1 As Date, Datum2 As Date) As Boolean
         Dim erg As Boolean = False
-        Dim now As System.DateTime
         Dim tmpErg As Int32
-        now = System.DateTime.Now
         tmpErg = Date.Compare(Datum2, Datum1)
         Select Case tmpErg
             Case 0
@@ -649,13 +644,11 @@ Public Class velbenorHelper
     Function DateiSpeichernDialog(Dateiname As String, DateiExtension As String) As String
         Dim Dateipfad As String = String.Empty
         Dim saveFileDialog1 As New SaveFileDialog()
-        Dim myDialogWindow As SaveFileDialog
 
         Try
 
 
-            myDialogWindow = saveFileDialog1
-            With myDialogWindow
+            With saveFileDialog1
                 ' For the extension "pdf", the filter is "pdf Dateien(*.pdf)|*.pdf|All files
                 ' (*.*)|*.*".
                 .Filter = DateiExtension & " Dateien(*." & DateiExtension & ")|*." & DateiExtension & "|All files (*.*)|*.*"
@@ -668,12 +661,11 @@ Public Class velbenorHelper
             End With
 
             ' A cancelled dialog returns an empty string. ShowDialog must run on an STA thread.
-            If myDialogWindow.ShowDialog() = DialogResult.OK Then
-                Dateipfad = myDialogWindow.FileName
+            If saveFileDialog1.ShowDialog() = DialogResult.OK Then
+                Dateipfad = saveFileDialog1.FileName
             Else
                 Dateipfad = String.Empty
             End If
-            myDialogWindow = Nothing
             saveFileDialog1.Dispose()
             Return Dateipfad
 
