@@ -1,4 +1,5 @@
 Imports Cobra.Common
+Imports SelriRix.Globals
 ''' <summary>
 '''     Dokumentenliste nach Datumsfeld filtern
 ''' </summary>
@@ -54,13 +55,13 @@ Public Class ClsQuerynachDatumFiltern
                 _spaltenNamen.Add(SpaltenArr(0))
                 _spaltenTypen.Add(SpaltenArr(1))
                 Select Case SpaltenTyp
-                    Case 2
+                    Case ColumnTyp.Datum
                         .Add(FeldName, GetType(Date))
-                    Case 0
+                    Case ColumnTyp.Text
                         .Add(FeldName, GetType(String))
-                    Case 1
+                    Case ColumnTyp.Zahl
                         .Add(FeldName, GetType(Integer))
-                    Case 3
+                    Case ColumnTyp.Nachkommazahl
                         .Add(FeldName, GetType(Decimal))
                     Case Else
                         .Add(FeldName, GetType(String))
@@ -166,7 +167,7 @@ Public Class ClsQuerynachDatumFiltern
             Dim sFeldwert = RecordArr(i)
             Dim sFeldTitel = _spaltenNamen(i)
             Select Case Integer.Parse(_spaltenTypen(i))
-                Case 2
+                Case ColumnTyp.Datum
                     If IsDate(sFeldwert) = True Then
                         _dokRow(sFeldTitel) = CDate(sFeldwert)
                     Else
@@ -174,9 +175,9 @@ Public Class ClsQuerynachDatumFiltern
                         ' if FromDate lies before that day.
                         _dokRow(sFeldTitel) = CDate("01.01.1900")
                     End If
-                Case 0
+                Case ColumnTyp.Text
                     _dokRow(sFeldTitel) = sFeldwert
-                Case 1
+                Case ColumnTyp.Zahl
                     If IsNumeric(sFeldwert) = True Then
                         _dokRow(sFeldTitel) = CInt(sFeldwert)
                     Else
@@ -184,7 +185,7 @@ Public Class ClsQuerynachDatumFiltern
                         ' indistinguishable from a real zero.
                         _dokRow(sFeldTitel) = 0
                     End If
-                Case 3
+                Case ColumnTyp.Nachkommazahl
                     If IsNumeric(sFeldwert) = True Then
                         _dokRow(sFeldTitel) = CType(sFeldwert, Decimal)
                     Else

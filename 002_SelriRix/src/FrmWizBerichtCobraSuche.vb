@@ -885,7 +885,6 @@ Sie haben die Möglichkeit Berichte für Cobra Suche Menü erstellen"
     ''' The numbers 0, 1 and 2 map to Text, Zahl and Datum. Any other number falls through to Text.
     ''' </summary>
     Public Function SpaltentypWert(EnumWertNummer As Integer) As IniEnum.Spaltentyp
-        Dim EnumName As String = String.Empty
         Try
             Select Case EnumWertNummer
                 Case 0

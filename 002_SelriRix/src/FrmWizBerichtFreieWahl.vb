@@ -1173,8 +1173,6 @@ Public Class FrmWizBerichtFreieWahl
 
         ' Übergabeparameter Nummer, Ergebnisparameter Name
 
-        Dim EnumWertName As String = String.Empty
-
         Try
 
             Select Case EnumWertNummer
