@@ -88,7 +88,7 @@ Public Class FrmWizBerichtCobraSuche
 		End Set
 	End Property
 
-	Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+	Private Sub FrmWizBerichtCobraSuche_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Me.Icon = ProjectResources.AppResources.Logo()
 		Me.CenterToParent()
 		WizPageWillkommen.HasNextButton = True
@@ -104,7 +104,7 @@ Public Class FrmWizBerichtCobraSuche
 		Me.CenterToParent()
 	End Sub
 
-	Private Sub Form1_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+	Private Sub FrmWizBerichtCobraSuche_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 		SetupToolTip()
 
 
@@ -142,7 +142,7 @@ Public Class FrmWizBerichtCobraSuche
 	''' Errors during saving are logged inside SpeicherprozessAusfuehren and not rethrown, so the
 	''' form closes either way.
 	''' </summary>
-	Private Sub WizardTemplate1_FinishClick() Handles WizardStatistikenErstellen.FinishClick
+	Private Sub WizardStatistikenErstellen_FinishClick() Handles WizardStatistikenErstellen.FinishClick
 		' Without a document field nothing is saved and the wizard stays open.
 		If cmbDokumentenfeld.Text = "" Then
 			MessageBox.Show("Bitte wählen Sie ein Datenbankfeld für die Suche.", My.Resources.Strings.FrmSchlagwortFeldwahl_Bedienhinweis_Label, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -154,7 +154,7 @@ Public Class FrmWizBerichtCobraSuche
 
     End Sub
 
-	Private Sub WizardTemplate_1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles WizardStatistikenErstellen.Load
+	Private Sub WizardStatistikenErstellen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles WizardStatistikenErstellen.Load
 		Me.Cursor = Cursors.WaitCursor
 		WizPageWillkommen.Hide()
 		WizPageWillkommen.HasNextButton = True
@@ -166,7 +166,7 @@ Public Class FrmWizBerichtCobraSuche
 		Me.Cursor = Cursors.Default
 	End Sub
 
-	Private Sub WizardTemplate1_OnMoveNext(ByVal currentPage As GNWizardFrameWork.WizardPage) _
+	Private Sub WizardStatistikenErstellen_OnMoveNext(ByVal currentPage As GNWizardFrameWork.WizardPage) _
 	   Handles WizardStatistikenErstellen.OnMoveNext
 
 		' Captions are reset before and after the page handling so every page shows its fixed
@@ -497,7 +497,7 @@ Public Class FrmWizBerichtCobraSuche
 		End If
 	End Sub
 
-	Private Sub lstAlleSchlagwoerter_ControlAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles lstgewaehlteSchlagwoerter.ControlAdded
+	Private Sub lstgewaehlteSchlagwoerter_ControlAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles lstgewaehlteSchlagwoerter.ControlAdded
 		WizPageSchlagwoerterWaehlen.HasNextButton = True
 	End Sub
 

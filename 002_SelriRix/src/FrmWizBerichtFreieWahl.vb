@@ -76,7 +76,7 @@ Public Class FrmWizBerichtFreieWahl
 
     End Sub
 
-    Private Sub FrmWizBerichtSchummelzettel_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub FrmWizBerichtFreieWahl_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
 
         btToolTips()
@@ -482,7 +482,7 @@ Public Class FrmWizBerichtFreieWahl
     ''' <summary>
     ''' The move buttons are enabled whenever the left list has items, selected or not.
     ''' </summary>
-    Private Sub lstAlleSchlagworte_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstAlleSchlagwoerter.SelectedIndexChanged
+    Private Sub lstAlleSchlagwoerter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstAlleSchlagwoerter.SelectedIndexChanged
 
         ' Buttons an / aus
         If Me.lstAlleSchlagwoerter.Items.Count > 0 Then
@@ -504,7 +504,7 @@ Public Class FrmWizBerichtFreieWahl
         End If
     End Sub
 
-    Private Sub lstgewaehlteSchlagworte_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstgewaehlteSchlagwoerter.SelectedIndexChanged
+    Private Sub lstgewaehlteSchlagwoerter_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstgewaehlteSchlagwoerter.SelectedIndexChanged
 
         ' Buttons an / aus
         If Me.lstgewaehlteSchlagwoerter.Items.Count > 0 Then

@@ -7,7 +7,7 @@ Public Class FrmWizStatistikOpener
     Public Property Berichtstyp As IniEnum.AwlInoxSearch
 
 
-    Private Sub GenerateReport_Load(o As Object, s As EventArgs) Handles Me.Load
+    Private Sub FrmWizStatistikOpener_Load(o As Object, s As EventArgs) Handles Me.Load
         CenterToParent()
         Icon = Global.ProjectResources.AppResources.Logo()
     End Sub

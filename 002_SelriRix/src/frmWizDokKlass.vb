@@ -15,7 +15,7 @@ Public Class frmWizDokKlass
     Private SysInfo As ZalbefenSysinfo
     Private cobraFunctions As cobraFunctions
     Private iniMain As IniSettings
-#Region "Initializezz"
+#Region "Initialize"
     Public Sub New(ByVal Parameter As String, ByVal iniMain As IniSettings, ByVal ZalbefenSysInfo As ZalbefenSysinfo)
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -61,7 +61,7 @@ Public Class frmWizDokKlass
     ''' <summary>
     ''' Runs after Load, once DokKey and IdentifierName are set.
     ''' </summary>
-    Private Sub Kurztext_Load(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmWizDokKlass_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Me.LeseArchiveDBs()
         Me.DokKlasseSetzen()
     End Sub
@@ -69,7 +69,7 @@ Public Class frmWizDokKlass
 #Region "Wizard"
 #Region "Event-Handler"
 
-    Private Sub OnLoad(sender As Object, e As EventArgs) Handles WizardDokKlasse.Load
+    Private Sub WizardDokKlasse_Load(sender As Object, e As EventArgs) Handles WizardDokKlasse.Load
         Me.Cursor = Cursors.WaitCursor
         WizPageWillkommen.HasNextButton = True
         WizPageWillkommen.HasPreviousButton = False
@@ -278,7 +278,7 @@ Public Class frmWizDokKlass
         End If
     End Sub
 
-    Private Sub Hilfe(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
+    Private Sub frmWizDokKlass_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
         Me.Close()
     End Sub
 
