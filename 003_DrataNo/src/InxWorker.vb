@@ -39,7 +39,6 @@ Namespace DrataNo
         End Class
 
         Private Const FehlerKennung As String = "ERROR:"
-        Private Const EigenschaftenTrenner As String = "#"
 
         ''' <summary>
         ''' Folder below which fetched documents are written

@@ -15,8 +15,6 @@ Public Class cryptAES
 		''' <param name="secretKey">The secret key used to encrypt the specified text.</param>
 		''' <returns>Returns an encrypted string, Base64 string format.</returns>
 		Public Function Encrypt(plainText As String, secretKey As String) As String
-			Dim base64Result As String = Nothing
-
 			Using memoryStream As New MemoryStream
 				Dim algorithm As RijndaelManaged = getAlgorithm(secretKey)
 
@@ -25,11 +23,9 @@ Public Class cryptAES
 
 					cryptoStream.Write(plainBytes, 0, plainBytes.Length)
 					cryptoStream.FlushFinalBlock()
-					base64Result = Convert.ToBase64String(memoryStream.ToArray)
+					Return Convert.ToBase64String(memoryStream.ToArray)
 				End Using
 			End Using
-
-			Return base64Result
 		End Function
 
 		''' <summary>
@@ -39,8 +35,6 @@ Public Class cryptAES
 		''' <param name="secretKey">The secret key used to decrypt the specified text.</param>
 		''' <returns>Returns a decrypted string.</returns>    
 		Public Function Decrypt(encryptedBytes As String, secretKey As String) As String
-			Dim decryptTextResult As String = Nothing
-
 			Using memoryStream As New MemoryStream(Convert.FromBase64String(encryptedBytes))
 				Dim algorithm As RijndaelManaged = getAlgorithm(secretKey)
 
@@ -53,11 +47,9 @@ Public Class cryptAES
 						plainCount += gelesen
 					Loop While gelesen > 0
 
-					decryptTextResult = Encoding.Unicode.GetString(plainBytes, 0, plainCount)
+					Return Encoding.Unicode.GetString(plainBytes, 0, plainCount)
 				End Using
 			End Using
-
-			Return decryptTextResult
 		End Function
 
 		''' <summary>
